@@ -1,0 +1,133 @@
+Public Class FindReplaceForm
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        Dim currentLocation As Integer
+        Dim searchString As Microsoft.VisualBasic.CompareMethod
+
+        ' Binary compares case-sensitively; Text ignores case.
+        If chkMatchCase.Checked = True Then
+            searchString = CompareMethod.Binary
+        Else : searchString = CompareMethod.Text
+        End If
+
+        currentLocation = InStr(1, Form1.RTB.Text, txtSearchTerm.Text, searchString)
+        If currentLocation = 0 Then
+            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            ' InStr returns a 1-based position, so subtracting 1 gives the 0-based index Select
+            ' expects. A match at the very start returns 1 and selects from 0.
+            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.RTB.ScrollToCaret()
+            ' The editor takes focus so the selection shows, and Timer1 later returns focus here.
+            Form1.Focus()
+            Timer1.Enabled = True
+        End If
+
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+        Dim currentLocation As Integer
+        Dim searchString As Microsoft.VisualBasic.CompareMethod
+        ' SelectionStart is 0-based and InStr is 1-based. Adding 2 starts one character past the
+        ' current match so it is not found again. For example, a selection at index 4 searches
+        ' from position 6.
+        currentLocation = Form1.RTB.SelectionStart + 2
+
+        If chkMatchCase.Checked = True Then
+            searchString = CompareMethod.Binary
+        Else : searchString = CompareMethod.Text
+        End If
+
+        currentLocation = (InStr(currentLocation, Form1.RTB.Text, txtSearchTerm.Text, searchString))
+        If currentLocation = 0 Then
+            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.RTB.ScrollToCaret()
+            Form1.Focus()
+            Timer1.Enabled = True
+        End If
+
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+
+        Dim currentLocation As Integer
+        Dim searchString As Microsoft.VisualBasic.CompareMethod
+
+        ' Text is replaced only when something is selected, so a first click just searches.
+        If Form1.RTB.SelectedText.Length <> 0 Then
+            Form1.RTB.SelectedText = txtReplacementText.Text
+        End If
+        currentLocation = Form1.RTB.SelectionStart + 2
+
+        If chkMatchCase.Checked = True Then
+            searchString = CompareMethod.Binary
+        Else : searchString = CompareMethod.Text
+        End If
+
+        currentLocation = (InStr(currentLocation, Form1.RTB.Text, txtSearchTerm.Text, searchString))
+        If currentLocation = 0 Then
+            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.RTB.ScrollToCaret()
+            Form1.Focus()
+            Timer1.Enabled = True
+        End If
+
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+
+        Dim selectionStartCache As Integer
+        Dim selectionLengthCache As Integer
+
+        selectionStartCache = Form1.RTB.SelectionStart
+        selectionLengthCache = Form1.RTB.SelectionLength
+
+        ' Replace runs over the RTF markup, not the plain text, and always compares
+        ' case-sensitively. Both terms lose leading and trailing spaces first.
+        Form1.RTB.Rtf = Replace(Form1.RTB.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text))
+        ' Assigning Rtf resets the selection, so the cached offsets are put back.
+        Form1.RTB.SelectionStart = selectionStartCache
+        Form1.RTB.SelectionLength = selectionLengthCache
+
+
+        Form1.Focus()
+        Timer1.Enabled = True
+
+
+    End Sub
+
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Static timerPass As Integer
+
+        ' The first cycle refocuses on the third tick. The increment below leaves the count at 1,
+        ' so later cycles refocus on the second.
+        If timerPass > 1 Then
+            timerPass = 0
+            Timer1.Enabled = False
+
+            Me.Focus()
+        End If
+        timerPass += 1
+    End Sub
+End Class

@@ -1,0 +1,130 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+
+        ' SelectionFont is Nothing when the selection mixes fonts, so the toggle is skipped rather
+        ' than applied to only part of it.
+        If EditorBox.SelectionFont Is Nothing = False Then
+            Dim currentFont As Font = EditorBox.SelectionFont
+            Dim newFontStyle As FontStyle
+
+            ' The new style is either italic alone or regular, so bold, underline or strikeout on
+            ' the selection are dropped either way; only family and size carry over.
+            If EditorBox.SelectionFont.Italic = True Then
+                newFontStyle = FontStyle.Regular
+            Else
+                newFontStyle = FontStyle.Italic
+            End If
+
+            EditorBox.SelectionFont = New Font(
+            currentFont.FontFamily,
+            currentFont.Size,
+            newFontStyle
+            )
+        End If
+
+    End Sub
+
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+
+        If EditorBox.SelectionFont Is Nothing = False Then
+            Dim currentFont As Font = EditorBox.SelectionFont
+            Dim newFontStyle As FontStyle
+
+            ' Same rule for underline: the result is underline alone or regular.
+            If EditorBox.SelectionFont.Underline = True Then
+                newFontStyle = FontStyle.Regular
+            Else
+                newFontStyle = FontStyle.Underline
+            End If
+
+            EditorBox.SelectionFont = New Font(
+            currentFont.FontFamily,
+            currentFont.Size,
+            newFontStyle
+            )
+        End If
+
+    End Sub
+
+    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+
+        If EditorBox.SelectionFont Is Nothing = False Then
+            Dim currentFont As Font = EditorBox.SelectionFont
+            Dim newFontStyle As FontStyle
+
+            ' Same rule for strikeout: the result is strikeout alone or regular.
+            If EditorBox.SelectionFont.Strikeout = True Then
+                newFontStyle = FontStyle.Regular
+            Else
+                newFontStyle = FontStyle.Strikeout
+            End If
+
+            EditorBox.SelectionFont = New Font(
+            currentFont.FontFamily,
+            currentFont.Size,
+            newFontStyle
+            )
+        End If
+
+    End Sub
+
+    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
+
+    End Sub
+
+    Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+
+        ' The dialog opens on the document's current layout, and its result is stored back only
+        ' when the user confirms with OK.
+        PageSetupDialog1.PageSettings = PrintDocument1.DefaultPageSettings
+
+        Try
+            ' Any failure while showing the dialog is reported to the user instead of ending the
+            ' program.
+            If PageSetupDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+
+    End Sub
+
+    Private Sub ContextMenuStrip1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextMenuStrip1.Click
+
+    End Sub
+
+    Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+
+    End Sub
+
+    Private Sub Form1_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+
+    End Sub
+
+    ''' <summary>
+    ''' Closing waits until the next tick after allowClose becomes True.
+    ''' </summary>
+    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
+
+        Try
+            ' End stops the process at once, without raising FormClosing or disposing the form.
+            If allowClose Then
+                End
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+
+    End Sub
+
+    Private Sub RTB_VScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditorBox.VScroll
+
+    End Sub
+End Class

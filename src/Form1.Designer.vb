@@ -1,0 +1,60 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnUndo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnFindNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnReplace As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnTimeDate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FormatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnWordWrap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnStatusBar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnAboutNotepad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents Tcount As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents EditorBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents MnRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnDeselectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents TCountLines As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TBackcolor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TCut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSpeaking As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents LineNumbers_For_RichTextBox1 As garrora.LineNumbers_For_RichTextBox
+    Friend WithEvents LineNumbers_For_RichTextBox2 As garrora.LineNumbers_For_RichTextBox
+
+End Class
