@@ -25,14 +25,14 @@ Public Class FindReplaceForm
         Else : searchString = CompareMethod.Text
         End If
 
-        currentLocation = InStr(1, Form1.RTB.Text, txtSearchTerm.Text, searchString)
+        currentLocation = InStr(1, Form1.EditorBox.Text, txtSearchTerm.Text, searchString)
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             ' InStr returns a 1-based position, so subtracting 1 gives the 0-based index Select
             ' expects. A match at the very start returns 1 and selects from 0.
-            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
-            Form1.RTB.ScrollToCaret()
+            Form1.EditorBox.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.EditorBox.ScrollToCaret()
             ' The editor takes focus so the selection shows, and Timer1 later returns focus here.
             Form1.Focus()
             Timer1.Enabled = True
@@ -47,19 +47,19 @@ Public Class FindReplaceForm
         ' SelectionStart is 0-based and InStr is 1-based. Adding 2 starts one character past the
         ' current match so it is not found again. For example, a selection at index 4 searches
         ' from position 6.
-        currentLocation = Form1.RTB.SelectionStart + 2
+        currentLocation = Form1.EditorBox.SelectionStart + 2
 
         If chkMatchCase.Checked = True Then
             searchString = CompareMethod.Binary
         Else : searchString = CompareMethod.Text
         End If
 
-        currentLocation = (InStr(currentLocation, Form1.RTB.Text, txtSearchTerm.Text, searchString))
+        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, searchString))
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
-            Form1.RTB.ScrollToCaret()
+            Form1.EditorBox.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.EditorBox.ScrollToCaret()
             Form1.Focus()
             Timer1.Enabled = True
         End If
@@ -72,22 +72,22 @@ Public Class FindReplaceForm
         Dim searchString As Microsoft.VisualBasic.CompareMethod
 
         ' Text is replaced only when something is selected, so a first click just searches.
-        If Form1.RTB.SelectedText.Length <> 0 Then
-            Form1.RTB.SelectedText = txtReplacementText.Text
+        If Form1.EditorBox.SelectedText.Length <> 0 Then
+            Form1.EditorBox.SelectedText = txtReplacementText.Text
         End If
-        currentLocation = Form1.RTB.SelectionStart + 2
+        currentLocation = Form1.EditorBox.SelectionStart + 2
 
         If chkMatchCase.Checked = True Then
             searchString = CompareMethod.Binary
         Else : searchString = CompareMethod.Text
         End If
 
-        currentLocation = (InStr(currentLocation, Form1.RTB.Text, txtSearchTerm.Text, searchString))
+        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, searchString))
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            Form1.RTB.Select(currentLocation - 1, txtSearchTerm.Text.Length)
-            Form1.RTB.ScrollToCaret()
+            Form1.EditorBox.Select(currentLocation - 1, txtSearchTerm.Text.Length)
+            Form1.EditorBox.ScrollToCaret()
             Form1.Focus()
             Timer1.Enabled = True
         End If
@@ -99,15 +99,15 @@ Public Class FindReplaceForm
         Dim selectionStartCache As Integer
         Dim selectionLengthCache As Integer
 
-        selectionStartCache = Form1.RTB.SelectionStart
-        selectionLengthCache = Form1.RTB.SelectionLength
+        selectionStartCache = Form1.EditorBox.SelectionStart
+        selectionLengthCache = Form1.EditorBox.SelectionLength
 
         ' Replace runs over the RTF markup, not the plain text, and always compares
         ' case-sensitively. Both terms lose leading and trailing spaces first.
-        Form1.RTB.Rtf = Replace(Form1.RTB.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text))
+        Form1.EditorBox.Rtf = Replace(Form1.EditorBox.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text))
         ' Assigning Rtf resets the selection, so the cached offsets are put back.
-        Form1.RTB.SelectionStart = selectionStartCache
-        Form1.RTB.SelectionLength = selectionLengthCache
+        Form1.EditorBox.SelectionStart = selectionStartCache
+        Form1.EditorBox.SelectionLength = selectionLengthCache
 
 
         Form1.Focus()

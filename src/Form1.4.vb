@@ -503,7 +503,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub pp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pp.Click
+    Private Sub pp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewButton2.Click
 
         Try
 
@@ -561,7 +561,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub dt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dt.Click
+    Private Sub dt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimeButton2.Click
          Try
              MnTimeDate_Click(sender, e)
          catch exp as Exception

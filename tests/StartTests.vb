@@ -1,0 +1,22 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartsWithTheFileGivenOnTheCommandLine()
+        Dim file As String = TempFile("greeting.txt", "Hello")
+        Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & file & """") With {.UseShellExecute = False})
+            Try
+                Dim shown As Boolean = False
+                For i As Integer = 1 To 60
+                    Dim x As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    shown = x.StandardOutput.ReadToEnd().Contains("""greeting"": (")
+                    x.WaitForExit()
+                    If shown Then Exit For
+                    Threading.Thread.Sleep(500)
+                Next
+                Assert.True(shown, "no window titled greeting")
+            Finally
+                p.Kill()
+            End Try
+        End Using
+    End Sub
+End Class
