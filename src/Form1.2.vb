@@ -20,6 +20,7 @@ Partial Public Class Form1
                             text1.Text = EditorBox.Text
                             Me.Text = "Saving your file..."
                             Dim str As String = text1.Text
+                            EncodedText = ""
                             ' Each UTF-16 unit is written as its decimal code plus the marker, so
                             ' "Hi" becomes "72", marker, "105", marker. Every code is therefore 0
                             ' to 65535.

@@ -62,7 +62,7 @@ Partial Public Class Form1
                                 ' Each character adds its decimal code and the separator, in the
                                 ' same layout as encoded(). Every pass rebuilds the whole string,
                                 ' so the cost grows with the square of the text length.
-                                EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                                EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                             Next
                             ' Setting Text fires TextChanged, so the character and line counters
                             ' briefly show the encoded text's figures until the restore below.
@@ -96,7 +96,7 @@ Partial Public Class Form1
                         For Each b In text1.Text
 
                             CharCount += 1
-                            EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                            EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                         Next
                         EditorBox.Text = EncodedText
                         EditorBox.SaveFile(_saveDialog.FileName, RichTextBoxStreamType.PlainText)
@@ -153,7 +153,7 @@ Partial Public Class Form1
                         Dim b As Char
                         EncodedText = ""
                         For Each b In text1.Text
-                            EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                            EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                         Next
                         EditorBox.Text = EncodedText
 
@@ -228,7 +228,7 @@ Partial Public Class Form1
                                 For Each b In text1.Text
 
                                     CharCount += 1
-                                    EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                                    EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
@@ -258,7 +258,7 @@ Partial Public Class Form1
                                 For Each b In text1.Text
 
                                     CharCount += 1
-                                    EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                                    EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
 
@@ -368,7 +368,7 @@ Partial Public Class Form1
                                 For Each b In text1.Text
 
                                     CharCount += 1
-                                    EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                                    EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
@@ -406,7 +406,7 @@ Partial Public Class Form1
                                 For Each b In text1.Text
 
                                     CharCount += 1
-                                    EncodedText = EncodedText + Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
+                                    EncodedText = EncodedText & Convert.ToInt32(b) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
                                 EditorBox.SaveFile(_saveDialog.FileName, RichTextBoxStreamType.PlainText)

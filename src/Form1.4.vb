@@ -124,8 +124,8 @@ Partial Public Class Form1
             End If
             Timer3.Enabled = True
             NotifyIcon1.Icon = My.Resources.favi
-            ' The extension is compared exactly as returned, so only lowercase ".vis" and ".rtf"
-            ' get their own formats and anything else is saved as plain text.
+            ' The extension is compared exactly as returned, so only lowercase ".vis", ".rtf" and
+            ' ".vs" get their own formats and anything else is saved as plain text.
             Dim ext As String = System.IO.Path.GetExtension(CurrentFilePath)
             If EditorBox.Modified
                 Dim i As Integer
@@ -144,7 +144,7 @@ Partial Public Class Form1
                                 Me.EncodedText = String.Empty
                                 For Each ch As Char In text1.Text
                                     CharCount += 1
-                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by Sam Sample:"
+                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by valnovia telrozo:"
                                 Next
                                 ' The box briefly holds the encoded text so that SaveFile writes
                                 ' it. text1 keeps the real text so it can be put back afterwards.
@@ -152,7 +152,7 @@ Partial Public Class Form1
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
                                 EditorBox.Modified = False
                                 EditorBox.Text = text1.Text
-                            Case ".rtf"
+                            Case ".rtf", ".vs"
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.RichText)
                             Case else
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
@@ -178,7 +178,7 @@ Partial Public Class Form1
                                 Me.EncodedText = String.Empty
                                 For Each ch As Char In text1.Text
                                     CharCount += 1
-                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by Sam Sample:"
+                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
                                 EditorBox.SaveFile(_saveDialog.FileName, RichTextBoxStreamType.PlainText)
@@ -327,7 +327,7 @@ Partial Public Class Form1
                             ' marker, "105", marker gives the lines "72" and "105", which decode
                             ' to "Hi".
                             wholetext = wholetext + System.IO.File.ReadAllText(arg)
-                            wholetext = wholetext.Replace(":Encoded by Sam Sample:", vbCrLf)
+                            wholetext = wholetext.Replace(":Encoded by valnovia telrozo:", vbCrLf)
                             System.IO.File.WriteAllText(Me.path & "t.txt", wholetext)
                             Dim lines As String() = System.IO.File.ReadAllLines(Me.path & "t.txt")
                             Dim s As String

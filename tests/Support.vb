@@ -61,6 +61,14 @@ Friend Module Support
         Return Sub(box) Controls(box).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
     End Function
 
+    ''' <summary>An answer to a file dialog: picks the file type by its 1-based index and the file, then confirms.</summary>
+    Function ChooseFile(ByVal file As String, ByVal filterIndex As Integer) As Action(Of Form)
+        Return Sub(box)
+                   Controls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = filterIndex - 1
+                   Type(file, If(box.Text.Contains("Open"), "Open", "Save"))(box)
+               End Sub
+    End Function
+
     ''' <summary>An answer that types the text into the box's first text field, then clicks the button.</summary>
     Function Type(ByVal text As String, ByVal caption As String) As Action(Of Form)
         Return Sub(box)
