@@ -500,13 +500,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PrevewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevewToolStripMenuItem.Click
-
+        pp_Click(sender, e)
     End Sub
 
     Private Sub pp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewButton2.Click
 
         Try
-
+            PrintPreviewDialog1.Document = PrintDocument1
+            PrintPreviewDialog1.ShowDialog()
         catch exp as Exception
             MsgBox(exp.message)
         end try

@@ -7,9 +7,7 @@ Public Class StartTests
             Try
                 Dim shown As Boolean = False
                 For i As Integer = 1 To 60
-                    Dim x As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    shown = x.StandardOutput.ReadToEnd().Contains("""greeting"": (")
-                    x.WaitForExit()
+                    shown = Run("xwininfo", "-root -tree").Contains("""greeting"": (")
                     If shown Then Exit For
                     Threading.Thread.Sleep(500)
                 Next

@@ -77,6 +77,15 @@ Friend Module Support
                End Sub
     End Function
 
+    ''' <summary>What a command prints.</summary>
+    Function Run(ByVal command As String, ByVal args As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo(command, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
     Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
