@@ -40,6 +40,7 @@ Partial Public Class Form1
                 EditorBox.Select(pos - 1, txt.Length)
                 EditorBox.ScrollToCaret()
                 Focus()
+                Return
             End If
             ' SelectionStart is 0-based, so SelectionStart + 1 is the InStr position of the
             ' current match, and + 2 starts one character past it. For a match at index 4 (InStr
