@@ -1,0 +1,114 @@
+Imports System.Runtime.InteropServices
+
+Public Class TrayTests
+
+    <DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")>
+    Private Shared Function XInternAtom(ByVal display As IntPtr, ByVal name As String, ByVal onlyIfExists As Boolean) As Long
+    End Function
+    <DllImport("libX11.so.6")>
+    Private Shared Function XSendEvent(ByVal display As IntPtr, ByVal window As Long, ByVal propagate As Boolean, ByVal mask As Long, ByVal e() As Long) As Integer
+    End Function
+    <DllImport("libX11.so.6")>
+    Private Shared Function XCloseDisplay(ByVal display As IntPtr) As Integer
+    End Function
+
+    ''' <summary>Asks the window to close as a window manager does, with WM_DELETE_WINDOW.</summary>
+    Private Shared Sub CloseWindow(ByVal window As Long)
+        Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        ' An XClientMessageEvent: type, serial, send_event, display, window, message_type, format, data.
+        Dim e(23) As Long
+        e(0) = 33
+        e(4) = window
+        e(5) = XInternAtom(display, "WM_PROTOCOLS", False)
+        e(6) = 32
+        e(7) = XInternAtom(display, "WM_DELETE_WINDOW", False)
+        XSendEvent(display, window, False, 0, e)
+        XCloseDisplay(display)
+    End Sub
+
+    Private Shared Sub Wait(ByVal seconds As Double)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do While Date.Now < until
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub V4sampleStartsHiddenWithAboutshowAndShowBringsTheWindowBack()
+        Dim f As garrora.Form1 = StartEditor("/v4sample")
+        Wait(0.5)
+        Assert.False(f.Visible)
+        Assert.True(Application.OpenForms.OfType(Of garrora.aboutshow)().Single().Visible)
+        Assert.Equal("", f.EditorBox.Text)
+        f.ToolStripMenuItem1.PerformClick()
+        Assert.True(f.Visible)
+        Assert.True(f.Timer2.Enabled)
+        Application.OpenForms.OfType(Of garrora.aboutshow)().Single().Close()
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAnUnchangedWindowHidesItToTheTray()
+        Dim f As garrora.Form1 = StartEditor()
+        f.EditorBox.Text = "kept until closed"
+        f.EditorBox.Modified = False
+        f.Close()
+        Application.DoEvents()
+        Assert.False(f.Visible)
+        Assert.False(f.IsDisposed)
+        Assert.True(f.NotifyIcon1.Visible)
+        Assert.Equal("", f.EditorBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAWindowOpenedWithAFileEndsTheProgram()
+        Dim file As String = TempFile("farewell.txt", "Bye")
+        Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & file & """") With {.UseShellExecute = False})
+            Try
+                Dim window As String = Nothing
+                For i As Integer = 1 To 60
+                    window = Run("xwininfo", "-root -tree").Split(ControlChars.Lf).Where(Function(l) l.Contains("""farewell"": (")).Select(Function(l) l.Trim().Split(" "c)(0)).FirstOrDefault()
+                    If window IsNot Nothing Then Exit For
+                    Threading.Thread.Sleep(500)
+                Next
+                Assert.NotNull(window)
+                Threading.Thread.Sleep(1000)
+                CloseWindow(Convert.ToInt64(window, 16))
+                Assert.True(p.WaitForExit(20000), "the program still runs")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheTrayIconStepsWhileTheWindowShowsAndStopsWhenHidden()
+        Dim f As garrora.Form1 = StartEditor()
+        Assert.True(f.Timer2.Enabled)
+        Dim frame As Icon = f.NotifyIcon1.Icon
+        Wait(1.2)
+        Assert.NotSame(frame, f.NotifyIcon1.Icon)
+        f.Hide()
+        Wait(1.2)
+        Assert.False(f.Timer2.Enabled)
+        frame = f.NotifyIcon1.Icon
+        Wait(1.2)
+        Assert.Same(frame, f.NotifyIcon1.Icon)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsFromHelpViewAndTheTrayAndTheWindowGreetsTheUser()
+        Dim f As garrora.Form1 = StartEditor()
+        For Each item As ToolStripMenuItem In {f.MnAboutNotepad, f.LeftPanelToolStripMenuItem, f.ToolStripMenuItem2}
+            item.PerformClick()
+            Application.DoEvents()
+            Dim about As garrora.about = Application.OpenForms.OfType(Of garrora.about)().Single(Function(a) Not TypeOf a Is garrora.aboutshow)
+            Assert.True(about.Visible)
+            about.Close()
+        Next
+        Assert.Equal("Hello   ", f.Label1.Text)
+        Assert.Equal(Environment.UserName.ToUpper(), f.Label2.Text)
+    End Sub
+End Class
