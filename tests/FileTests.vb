@@ -17,6 +17,16 @@ Public Class FileTests
     ''' Mono writes plain text as ASCII (so .txt keeps no accent) and reads rich text back with a
     ''' final line break.
     ''' </summary>
+    ''' <summary>A document saved through Save As as the file's type, then changed to the text.</summary>
+    Private Shared Function SavedThenChanged(ByVal file As String, ByVal filterIndex As Integer, ByVal text As String) As garrora.Form1
+        Dim f As garrora.Form1 = Typed("first")
+        Answer(ChooseFile(file, filterIndex))
+        f.MnSaveAs.PerformClick()
+        f.EditorBox.Text = text
+        f.EditorBox.Modified = True
+        Return f
+    End Function
+
     <Theory>
     <InlineData("note.txt", 3, "Cafe bold")>
     <InlineData("note.rtf", 4, "Café bold")>
@@ -75,11 +85,7 @@ Public Class FileTests
     <Fact>
     Public Sub ExitSavesAModifiedDocumentToItsPath()
         Dim file As String = TempFile("exit.vis")
-        Dim f As garrora.Form1 = Typed("old")
-        Answer(ChooseFile(file, 2))
-        f.MnSaveAs.PerformClick()
-        f.EditorBox.Text = "new"
-        f.EditorBox.Modified = True
+        Dim f As garrora.Form1 = SavedThenChanged(file, 2, "new")
         Answer(Click("Yes"))
         f.MnExit.PerformClick()
         Assert.Equal(Encoded("new"), IO.File.ReadAllText(file))
@@ -88,11 +94,7 @@ Public Class FileTests
     <Fact>
     Public Sub ClosingSavesAVsDocumentAsRichText()
         Dim file As String = TempFile("story.vs")
-        Dim f As garrora.Form1 = Typed("plain")
-        Answer(ChooseFile(file, 1))
-        f.MnSaveAs.PerformClick()
-        f.EditorBox.Text = "changed"
-        f.EditorBox.Modified = True
+        Dim f As garrora.Form1 = SavedThenChanged(file, 1, "changed")
         Answer(Click("Yes"))
         f.Close()
         Application.DoEvents()
@@ -105,11 +107,7 @@ Public Class FileTests
     <Fact>
     Public Sub OpenSavesAModifiedVisDocumentWithOnlyItsText()
         Dim file As String = TempFile("twice.vis")
-        Dim f As garrora.Form1 = Typed("first")
-        Answer(ChooseFile(file, 2))
-        f.MnSaveAs.PerformClick()
-        f.EditorBox.Text = "second"
-        f.EditorBox.Modified = True
+        Dim f As garrora.Form1 = SavedThenChanged(file, 2, "second")
         Answer(Click("Cancel"))
         f.MnOpen.PerformClick()
         Assert.Equal(Encoded("second"), IO.File.ReadAllText(file))

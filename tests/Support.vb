@@ -77,6 +77,21 @@ Friend Module Support
                End Sub
     End Function
 
+    ''' <summary>Starts garrora.exe as a user does, with the file to open.</summary>
+    Function Launch(ByVal file As String) As Process
+        Return Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & file & """") With {.UseShellExecute = False})
+    End Function
+
+    ''' <summary>The id of the window with this title once it shows, or Nothing after 30 s.</summary>
+    Function WindowOf(ByVal title As String) As String
+        For i As Integer = 1 To 60
+            Dim line As String = Run("xwininfo", "-root -tree").Split(ControlChars.Lf).FirstOrDefault(Function(l) l.Contains("""" & title & """: ("))
+            If line IsNot Nothing Then Return line.Trim().Split(" "c)(0)
+            Threading.Thread.Sleep(500)
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>What a command prints.</summary>
     Function Run(ByVal command As String, ByVal args As String) As String
         Using p As Process = Process.Start(New ProcessStartInfo(command, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})

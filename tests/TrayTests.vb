@@ -64,15 +64,9 @@ Public Class TrayTests
 
     <Fact>
     Public Sub ClosingAWindowOpenedWithAFileEndsTheProgram()
-        Dim file As String = TempFile("farewell.txt", "Bye")
-        Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & file & """") With {.UseShellExecute = False})
+        Using p As Process = Launch(TempFile("farewell.txt", "Bye"))
             Try
-                Dim window As String = Nothing
-                For i As Integer = 1 To 60
-                    window = Run("xwininfo", "-root -tree").Split(ControlChars.Lf).Where(Function(l) l.Contains("""farewell"": (")).Select(Function(l) l.Trim().Split(" "c)(0)).FirstOrDefault()
-                    If window IsNot Nothing Then Exit For
-                    Threading.Thread.Sleep(500)
-                Next
+                Dim window As String = WindowOf("farewell")
                 Assert.NotNull(window)
                 Threading.Thread.Sleep(1000)
                 CloseWindow(Convert.ToInt64(window, 16))
