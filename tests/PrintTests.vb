@@ -12,7 +12,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintWritesTheTextOnSeveralPagesTheSameEachTime()
-        Dim folder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before As String() = If(Directory.Exists(folder), Directory.GetFiles(folder), {})
         Dim f As garrora.Form1 = Document()
         Answer(Click("OK"))
