@@ -7,10 +7,6 @@ Public Class LineNumbers_For_RichTextBox
 
     Private WithEvents _richTextBox As RichTextBox
 
-    Public Sub New()
-        Me.DoubleBuffered = True
-    End Sub
-
     ''' <summary>
     ''' The RichTextBox whose lines are numbered. Joining a box makes the gutter follow it.
     ''' </summary>
