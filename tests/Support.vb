@@ -77,16 +77,21 @@ Friend Module Support
                End Sub
     End Function
 
-    ''' <summary>Starts garrora.exe as a user does, with the file to open.</summary>
-    Function Launch(ByVal file As String) As Process
-        Return Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & file & """") With {.UseShellExecute = False})
+    ''' <summary>Starts garrora.exe as a user does, with the file to open if one is given.</summary>
+    Function Launch(Optional ByVal file As String = Nothing) As Process
+        Return Process.Start(New ProcessStartInfo("mono", """" & Exe & """" & If(file Is Nothing, "", " """ & file & """")) With {.UseShellExecute = False})
     End Function
 
-    ''' <summary>The id of the window with this title once it shows, or Nothing after 30 s.</summary>
-    Function WindowOf(ByVal title As String) As String
+    ''' <summary>The ids of the windows with this title.</summary>
+    Function WindowsOf(ByVal title As String) As List(Of String)
+        Return Run("xwininfo", "-root -tree").Split(ControlChars.Lf).Where(Function(l) l.Contains("""" & title & """: (")).Select(Function(l) l.Trim().Split(" "c)(0)).ToList()
+    End Function
+
+    ''' <summary>The id of a window with this title, other than those given, once it shows, or Nothing after 30 s.</summary>
+    Function WindowOf(ByVal title As String, Optional ByVal except As List(Of String) = Nothing) As String
         For i As Integer = 1 To 60
-            Dim line As String = Run("xwininfo", "-root -tree").Split(ControlChars.Lf).FirstOrDefault(Function(l) l.Contains("""" & title & """: ("))
-            If line IsNot Nothing Then Return line.Trim().Split(" "c)(0)
+            Dim window As String = WindowsOf(title).FirstOrDefault(Function(w) except Is Nothing OrElse Not except.Contains(w))
+            If window IsNot Nothing Then Return window
             Threading.Thread.Sleep(500)
         Next
         Return Nothing

@@ -29,6 +29,33 @@ Public Class TrayTests
         XCloseDisplay(display)
     End Sub
 
+    ''' <summary>Whether the condition comes true within 20 s.</summary>
+    Private Shared Function Eventually(ByVal condition As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 40
+            If condition() Then Return True
+            Threading.Thread.Sleep(500)
+        Next
+        Return False
+    End Function
+
+    Private Shared Function Mapped(ByVal window As String) As Boolean
+        Return Run("xwininfo", "-id " & window).Contains("IsViewable")
+    End Function
+
+    ''' <summary>
+    ''' The middle of the icon that the program of this window docked in the tray, as "x y" on the
+    ''' screen. The program's windows share the high bits of their ids, those of its X client.
+    ''' </summary>
+    Private Shared Function IconIn(ByVal tray As String, ByVal window As String) As String
+        For Each line As String In Run("xwininfo", "-tree -id " & tray).Split(ControlChars.Lf)
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(line, "^\s*0x([0-9a-f]+) .* (\d+)x(\d+)\+-?\d+\+-?\d+\s+\+(-?\d+)\+(-?\d+)")
+            If m.Success AndAlso Convert.ToInt64(m.Groups(1).Value, 16) >> 21 = Convert.ToInt64(window, 16) >> 21 Then
+                Return (CInt(m.Groups(4).Value) + CInt(m.Groups(2).Value) \ 2) & " " & (CInt(m.Groups(5).Value) + CInt(m.Groups(3).Value) \ 2)
+            End If
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Sub Wait(ByVal seconds As Double)
         Dim until As Date = Date.Now.AddSeconds(seconds)
         Do While Date.Now < until
@@ -73,6 +100,37 @@ Public Class TrayTests
                 Assert.True(p.WaitForExit(20000), "the program still runs")
             Finally
                 If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheTrayIconsDoubleClickBringsTheWindowBackAndItsExitEndsTheProgram()
+        Dim before As List(Of String) = WindowsOf("garroRa")
+        Using tray As Process = Process.Start("trayer", "--edge top --align left")
+            Try
+                Dim panel As String = WindowOf("panel")
+                Assert.NotNull(panel)
+                Using p As Process = Launch()
+                    Try
+                        Dim window As String = WindowOf("garroRa", before)
+                        Assert.NotNull(window)
+                        Threading.Thread.Sleep(1000)
+                        Dim icon As String = IconIn(panel, window)
+                        Assert.NotNull(icon)
+                        CloseWindow(Convert.ToInt64(window, 16))
+                        Assert.True(Eventually(Function() Not Mapped(window)), "closing left the window on screen")
+                        Assert.False(p.HasExited)
+                        Run("xdotool", "mousemove " & icon & " click --repeat 2 --delay 100 1")
+                        Assert.True(Eventually(Function() Mapped(window)), "a double click did not bring the window back")
+                        Run("xdotool", "mousemove " & icon & " click 3 sleep 1 key Up Return")
+                        Assert.True(p.WaitForExit(20000), "Exit left the program running")
+                    Finally
+                        If Not p.HasExited Then p.Kill()
+                    End Try
+                End Using
+            Finally
+                tray.Kill()
             End Try
         End Using
     End Sub
