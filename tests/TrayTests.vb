@@ -16,16 +16,16 @@ Public Class TrayTests
     End Function
 
     ''' <summary>Asks the window to close as a window manager does, with WM_DELETE_WINDOW.</summary>
-    Private Shared Sub CloseWindow(ByVal window As Long)
+    Private Shared Sub CloseWindow(ByVal window As String)
         Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
         ' An XClientMessageEvent: type, serial, send_event, display, window, message_type, format, data.
         Dim e(23) As Long
         e(0) = 33
-        e(4) = window
+        e(4) = Convert.ToInt64(window, 16)
         e(5) = XInternAtom(display, "WM_PROTOCOLS", False)
         e(6) = 32
         e(7) = XInternAtom(display, "WM_DELETE_WINDOW", False)
-        XSendEvent(display, window, False, 0, e)
+        XSendEvent(display, e(4), False, 0, e)
         XCloseDisplay(display)
     End Sub
 
@@ -96,7 +96,7 @@ Public Class TrayTests
                 Dim window As String = WindowOf("farewell")
                 Assert.NotNull(window)
                 Threading.Thread.Sleep(1000)
-                CloseWindow(Convert.ToInt64(window, 16))
+                CloseWindow(window)
                 Assert.True(p.WaitForExit(20000), "the program still runs")
             Finally
                 If Not p.HasExited Then p.Kill()
@@ -118,7 +118,7 @@ Public Class TrayTests
                         Threading.Thread.Sleep(1000)
                         Dim icon As String = IconIn(panel, window)
                         Assert.NotNull(icon)
-                        CloseWindow(Convert.ToInt64(window, 16))
+                        CloseWindow(window)
                         Assert.True(Eventually(Function() Not Mapped(window)), "closing left the window on screen")
                         Assert.False(p.HasExited)
                         Run("xdotool", "mousemove " & icon & " click --repeat 2 --delay 100 1")
