@@ -61,6 +61,10 @@ Partial Public Class Form1
                 ' on the file's extension.
                 If _openDialog.FilterIndex = 2 Then
                     Me.Text = IO.Path.GetFileNameWithoutExtension(_openDialog.FileName)
+                    ' These fields are appended to, so they start empty for each decode, even
+                    ' after one that failed.
+                    wholetext = String.Empty
+                    DecodedText = String.Empty
                     wholetext += File.ReadAllText(_openDialog.FileName)
                     ' Each marker becomes a line break, so each code ends up on its own line. The
                     ' trailing marker only leaves a final CRLF, and ReadAllLines returns no empty
@@ -79,10 +83,6 @@ Partial Public Class Form1
                     Next
 
                     EditorBox.Text = DecodedText
-                    ' These fields are appended to with +=, so they must be emptied before the
-                    ' next decode.
-                    wholetext = String.Empty
-                    DecodedText = String.Empty
                     File.Delete(path & "t.txt")
 
                 Else

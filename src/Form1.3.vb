@@ -216,9 +216,9 @@ Partial Public Class Form1
                     If CurrentFilePath > "" Then
 
                         extension = System.IO.Path.GetExtension(CurrentFilePath)
+                        ' Lowercasing makes ".VIS" and ".vis" take the same branch.
+                        extension = extension.ToLower
 
-                        ' The match here is case-sensitive because the extension is not
-                        ' lowercased, so ".VIS" falls to Case Else and is written as plain text.
                         Select Case extension
                             Case ".vis"
                                 text1.Text = EditorBox.Text
@@ -295,10 +295,11 @@ Partial Public Class Form1
                                 EditorBox.Clear()
                                 Me.Text = "New garroRa Document"
                             End If
+                        Else
+                            ' A cancelled save dialog keeps the document as it was.
+                            Return
                         End If
                     End If
-                    ' This is reached on Yes whether or not the save dialog was confirmed, so
-                    ' Cancel still discards the text.
                     CurrentFilePath = ""
                     EditorBox.Clear()
                     Me.Text = "New garroRa Document"
@@ -311,8 +312,8 @@ Partial Public Class Form1
                 EditorBox.Clear()
                 Me.Text = "New garroRa Document"
             End If
-            ' Runs on every path, including an empty box and a No answer, so New always ends with
-            ' an empty, untitled document.
+            ' Runs on every path but a cancelled save, including an empty box and a No answer, so
+            ' New ends with an empty, untitled document.
             CurrentFilePath = ""
             EditorBox.Clear()
             Me.Text = "New garroRa Document"
@@ -386,6 +387,7 @@ Partial Public Class Form1
                             Case Else
                                 EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
                         End Select
+                        EditorBox.Modified = False
                         ' End stops the process at once, without raising the form's closing
                         ' events. The tray icon is hidden first here; the other End calls do not
                         ' hide it.
@@ -393,6 +395,7 @@ Partial Public Class Form1
                             NotifyIcon1.Visible = False
                             End
                         End If
+                        Me.Close()
                     Else
                         NotifyIcon1.Icon = My.Resources.favi
                         _saveDialog.Title = "garroRa: Save  file"
@@ -449,19 +452,22 @@ Partial Public Class Form1
 
                             End If
                             ' Runs after every dialog branch, so with cmd True the process ends
-                            ' even when the chosen branch did not call End.
+                            ' even when the chosen branch did not call End; otherwise the saved
+                            ' document closes to the tray.
                             If cmd = True Then
                                 End
 
 
                             End If
+                            EditorBox.Modified = False
+                            Me.Close()
 
                         End If
 
                     End If
                 ElseIf slv = vbNo Then
-                    ' With cmd False, answering No does not close the form. It only clears the
-                    ' text and both dialogs' file names.
+                    ' With cmd False, answering No clears the text and both dialogs' file names,
+                    ' then closes the form to the tray.
                     If cmd = True Then
                         arg = ""
                         End
@@ -472,6 +478,7 @@ Partial Public Class Form1
 
                     NotifyIcon1.Icon = My.Resources.favi
                     EditorBox.Modified = False
+                    Me.Close()
 
                 End If
 
@@ -484,8 +491,6 @@ Partial Public Class Form1
                         End
 
                     End If
-                    ' Me.Close is reached only when nothing is modified, the user confirms, and
-                    ' cmd is False.
                     Me.Close()
 
                 End If

@@ -125,9 +125,9 @@ Partial Public Class Form1
             End If
             Timer3.Enabled = True
             NotifyIcon1.Icon = My.Resources.favi
-            ' The extension is compared exactly as returned, so only lowercase ".vis", ".rtf" and
-            ' ".vs" get their own formats and anything else is saved as plain text.
-            Dim ext As String = System.IO.Path.GetExtension(CurrentFilePath)
+            ' The extension is lowercased, so ".VIS" and ".vis" get the same format and anything
+            ' but ".vis", ".rtf" and ".vs" is saved as plain text.
+            Dim ext As String = System.IO.Path.GetExtension(CurrentFilePath).ToLower()
             If EditorBox.Modified
                 Dim i As Integer
 
@@ -327,6 +327,10 @@ Partial Public Class Form1
                             ' ReadAllLines does not return it as an empty line. For example, "72",
                             ' marker, "105", marker gives the lines "72" and "105", which decode
                             ' to "Hi".
+                            ' wholetext and DecodedText are fields that build on their previous
+                            ' values, so they are cleared first and each load starts empty.
+                            wholetext = String.Empty
+                            DecodedText = String.Empty
                             wholetext = wholetext + System.IO.File.ReadAllText(arg)
                             wholetext = wholetext.Replace(":Encoded by valnovia telrozo:", vbCrLf)
                             System.IO.File.WriteAllText(Me.path & "t.txt", wholetext)
@@ -341,11 +345,6 @@ Partial Public Class Form1
                             Next
 
                             EditorBox.Text = DecodedText
-                            ' wholetext and DecodedText are fields that build on their previous
-                            ' values, so they are cleared after use and the next load starts
-                            ' empty.
-                            wholetext = String.Empty
-                            DecodedText = String.Empty
                             System.IO.File.Delete(Me.path & "t.txt")
                         Case ".txt"
                             Me.Text = System.IO.Path.GetFileNameWithoutExtension(arg)

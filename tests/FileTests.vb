@@ -13,10 +13,6 @@ Public Class FileTests
         Return f
     End Function
 
-    ''' <summary>
-    ''' Mono writes plain text as ASCII (so .txt keeps no accent) and reads rich text back with a
-    ''' final line break.
-    ''' </summary>
     ''' <summary>A document saved through Save As as the file's type, then changed to the text.</summary>
     Private Shared Function SavedThenChanged(ByVal file As String, ByVal filterIndex As Integer, ByVal text As String) As garrora.Form1
         Dim f As garrora.Form1 = Typed("first")
@@ -27,6 +23,10 @@ Public Class FileTests
         Return f
     End Function
 
+    ''' <summary>
+    ''' Mono writes plain text as ASCII (so .txt keeps no accent) and reads rich text back with a
+    ''' final line break.
+    ''' </summary>
     <Theory>
     <InlineData("note.txt", 3, "Cafe bold")>
     <InlineData("note.rtf", 4, "Café bold")>
@@ -83,12 +83,48 @@ Public Class FileTests
     End Sub
 
     <Fact>
-    Public Sub ExitSavesAModifiedDocumentToItsPath()
-        Dim file As String = TempFile("exit.vis")
-        Dim f As garrora.Form1 = SavedThenChanged(file, 2, "new")
-        Answer(Click("Yes"))
+    Public Sub NewKeepsTheDocumentWhenItsSaveDialogIsCancelled()
+        Dim f As garrora.Form1 = Typed("draft")
+        Dim asked As List(Of String) = Answer(Click("Yes"), Click("Cancel"))
+        f.MnNew.PerformClick()
+        Assert.Equal(2, asked.Count)
+        Assert.Equal("draft", f.EditorBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AnUpperCaseVisIsSavedEncodedOnClosingAndOnNew()
+        For Each closing As Boolean In {True, False}
+            Dim file As String = TempFile("UP.VIS")
+            Dim f As garrora.Form1 = SavedThenChanged(file, 2, "new")
+            Answer(Click("Yes"))
+            If closing Then f.Close() Else f.MnNew.PerformClick()
+            Assert.Equal(Encoded("new"), IO.File.ReadAllText(file))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExitSavesAModifiedDocumentToItsPathOnceAndClosesToTheTray()
+        For Each vis As Boolean In {True, False}
+            Dim file As String = TempFile(If(vis, "exit.vis", "exit.rtf"))
+            Dim f As garrora.Form1 = SavedThenChanged(file, If(vis, 2, 4), "new")
+            Dim asked As List(Of String) = Answer(Click("Yes"))
+            f.MnExit.PerformClick()
+            Application.DoEvents()
+            Assert.Single(asked)
+            Assert.Contains(If(vis, Encoded("new"), "new"), IO.File.ReadAllText(file))
+            Assert.False(f.Visible)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExitWithoutSavingClosesToTheTrayAndTheProgramGoesOn()
+        Dim f As garrora.Form1 = Typed("draft")
+        Answer(Click("No"))
         f.MnExit.PerformClick()
-        Assert.Equal(Encoded("new"), IO.File.ReadAllText(file))
+        Application.DoEvents()
+        Assert.False(f.Visible)
+        Assert.False(f.IsDisposed)
+        Assert.True(f.NotifyIcon1.Visible)
     End Sub
 
     <Fact>
@@ -122,5 +158,8 @@ Public Class FileTests
         f.MnOpen.PerformClick()
         Assert.Equal(2, boxes.Count)
         Assert.Equal("kept", f.EditorBox.Text)
+        Answer(ChooseFile(TempFile("good.vis", Encoded("Hi")), 2))
+        f.MnOpen.PerformClick()
+        Assert.Equal("Hi", f.EditorBox.Text)
     End Sub
 End Class
