@@ -102,10 +102,24 @@ Public Class FindReplaceForm
         selectionStartCache = Form1.EditorBox.SelectionStart
         selectionLengthCache = Form1.EditorBox.SelectionLength
 
-        ' Replace runs over the RTF markup, not the plain text, and always compares
-        ' case-sensitively. Both terms lose leading and trailing spaces first.
-        Form1.EditorBox.Rtf = Replace(Form1.EditorBox.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text))
-        ' Assigning Rtf resets the selection, so the cached offsets are put back.
+        Dim searchString As Microsoft.VisualBasic.CompareMethod
+        If chkMatchCase.Checked = True Then
+            searchString = CompareMethod.Binary
+        Else : searchString = CompareMethod.Text
+        End If
+
+        ' Each match in the text is selected and replaced in place, so the formatting stays and
+        ' the document is left changed. Both terms lose leading and trailing spaces first, and
+        ' the search goes on after each replacement, so it is not matched again.
+        Dim findText As String = Trim(txtSearchTerm.Text)
+        Dim replaceText As String = Trim(txtReplacementText.Text)
+        Dim currentLocation As Integer = InStr(1, Form1.EditorBox.Text, findText, searchString)
+        Do While currentLocation > 0 AndAlso findText <> ""
+            Form1.EditorBox.Select(currentLocation - 1, findText.Length)
+            Form1.EditorBox.SelectedText = replaceText
+            currentLocation = InStr(currentLocation + replaceText.Length, Form1.EditorBox.Text, findText, searchString)
+        Loop
+        ' Replacing moves the selection, so the cached offsets are put back.
         Form1.EditorBox.SelectionStart = selectionStartCache
         Form1.EditorBox.SelectionLength = selectionLengthCache
 

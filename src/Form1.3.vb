@@ -531,20 +531,20 @@ Partial Public Class Form1
     End Sub
 #Region "Delete Option "
     Private Sub MnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnDelete.Click
-        ' Clears the whole document, not just the selection.
-        EditorBox.Text = ""
+        ' Deletes the selection, as Cut does, without the clipboard.
+        EditorBox.SelectedText = ""
     End Sub
 #End Region
 #Region "find option"
     Private Sub MnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFind.Click
         Try
-            Dim f As New FindReplaceForm
+            Dim f As FindReplaceForm = FindReplaceForm
             txt = InputBox("Enter a string to find ", "")
             Dim cm As CompareMethod
             ' InputBox returns "" on Cancel or empty input, and both cases skip the search.
             If txt > "" Then
-                ' f is a new FindReplaceForm that is never shown, so this reads the checkbox's
-                ' initial state.
+                ' f is the one Find & Replace form that the user sees, so its Match Case box
+                ' decides.
                 If (f.chkMatchCase.Checked) Then
                     cm = CompareMethod.Binary
                 ElseIf (Not f.chkMatchCase.Checked) Then
@@ -579,8 +579,7 @@ Partial Public Class Form1
 #Region "replace"
     Private Sub MnReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnReplace.Click
         Try
-            Dim rp As New FindReplaceForm
-            rp.Show()
+            FindReplaceForm.Show()
 
         Catch ex As Exception
             MsgBox(ex.Message)

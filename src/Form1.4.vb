@@ -19,7 +19,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub MnFindNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFindNext.Click
         Try
-            Dim fn As FindReplaceForm = New FindReplaceForm()
+            Dim fn As FindReplaceForm = FindReplaceForm
             If txt = ""
                 txt = InputBox("Enter a string to find ")
                 Dim comparison As CompareMethod
@@ -679,12 +679,11 @@ Partial Public Class Form1
         If Not EditorBox.SelectionFont Is Nothing
             Dim currentFont As Font = EditorBox.SelectionFont
             Dim ff As System.Drawing.FontStyle
-            ' Only Bold or Regular is applied, so any other style on the selection, such as
-            ' italic, is replaced.
+            ' Bold is toggled and the selection's other styles, such as italic, are kept.
             If EditorBox.SelectionFont.Bold
-                ff = FontStyle.Regular
+                ff = currentFont.Style And Not FontStyle.Bold
             Else
-                ff = FontStyle.Bold
+                ff = currentFont.Style Or FontStyle.Bold
             end if
             EditorBox.SelectionFont = New Font( _
                 currentFont.FontFamily, _

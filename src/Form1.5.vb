@@ -9,12 +9,12 @@ Partial Public Class Form1
             Dim currentFont As Font = EditorBox.SelectionFont
             Dim newFontStyle As FontStyle
 
-            ' The new style is either italic alone or regular, so bold, underline or strikeout on
-            ' the selection are dropped either way; only family and size carry over.
+            ' Italic is toggled; bold, underline or strikeout on the selection are kept, as are
+            ' family and size.
             If EditorBox.SelectionFont.Italic = True Then
-                newFontStyle = FontStyle.Regular
+                newFontStyle = currentFont.Style And Not FontStyle.Italic
             Else
-                newFontStyle = FontStyle.Italic
+                newFontStyle = currentFont.Style Or FontStyle.Italic
             End If
 
             EditorBox.SelectionFont = New Font(
@@ -32,11 +32,11 @@ Partial Public Class Form1
             Dim currentFont As Font = EditorBox.SelectionFont
             Dim newFontStyle As FontStyle
 
-            ' Same rule for underline: the result is underline alone or regular.
+            ' Same rule for underline: it is toggled and the other styles are kept.
             If EditorBox.SelectionFont.Underline = True Then
-                newFontStyle = FontStyle.Regular
+                newFontStyle = currentFont.Style And Not FontStyle.Underline
             Else
-                newFontStyle = FontStyle.Underline
+                newFontStyle = currentFont.Style Or FontStyle.Underline
             End If
 
             EditorBox.SelectionFont = New Font(
@@ -54,11 +54,11 @@ Partial Public Class Form1
             Dim currentFont As Font = EditorBox.SelectionFont
             Dim newFontStyle As FontStyle
 
-            ' Same rule for strikeout: the result is strikeout alone or regular.
+            ' Same rule for strikeout: it is toggled and the other styles are kept.
             If EditorBox.SelectionFont.Strikeout = True Then
-                newFontStyle = FontStyle.Regular
+                newFontStyle = currentFont.Style And Not FontStyle.Strikeout
             Else
-                newFontStyle = FontStyle.Strikeout
+                newFontStyle = currentFont.Style Or FontStyle.Strikeout
             End If
 
             EditorBox.SelectionFont = New Font(

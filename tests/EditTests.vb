@@ -60,8 +60,9 @@ Public Class EditTests
         f.DateTimeButton2.PerformClick()
         Dim inserted As String = f.EditorBox.Text.Substring(1, f.EditorBox.TextLength - 3)
         Assert.True(Date.Now - Date.Parse(inserted) < TimeSpan.FromMinutes(1), inserted)
+        f.EditorBox.Select(1, f.EditorBox.TextLength - 3)
         f.MnDelete.PerformClick()
-        Assert.Equal("", f.EditorBox.Text)
+        Assert.Equal("abc", f.EditorBox.Text)
     End Sub
 
     <Fact>
@@ -74,6 +75,13 @@ Public Class EditTests
         Dim boxes As List(Of String) = Answer(Type("bird", "OK"), Click("OK"))
         f.MnFind.PerformClick()
         Assert.Equal({"garrora", "No Matches"}, boxes)
+
+        f.MnReplace.PerformClick()
+        Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single().chkMatchCase.Checked = True
+        Answer(Type("CAT", "OK"))
+        f.FindButton.PerformClick()
+        Assert.Equal({8, 3}, Selected(f))
+        Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single().Close()
     End Sub
 
     <Fact>
@@ -97,6 +105,7 @@ Public Class EditTests
     Public Sub TheReplaceFormFindsWithOrWithoutMatchCaseAndReplaces()
         Dim f As garrora.Form1 = Editor(Sample)
         f.MnReplace.PerformClick()
+        f.MnReplace.PerformClick()
         Dim rp As garrora.FindReplaceForm = Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single()
         rp.txtSearchTerm.Text = "cat"
         rp.Button1.PerformClick()
@@ -116,10 +125,36 @@ Public Class EditTests
         rp.Button3.PerformClick()
         Assert.Equal("Cat owl CAT dog", f.EditorBox.Text)
         Assert.Equal({8, 3}, Selected(f))
-        rp.txtSearchTerm.Text = "dog"
-        rp.Button4.PerformClick()
-        Assert.Equal("Cat owl CAT owl", f.EditorBox.Text.TrimEnd(ControlChars.Lf))
         rp.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceAllChangesTheTextAloneFollowingMatchCaseAndSaveWritesIt()
+        Dim file As String = TempFile("farm.rtf")
+        Dim f As garrora.Form1 = Editor("a cat" & vbLf & "A bat" & vbLf & "a rat")
+        f.EditorBox.Select(2, 3)
+        f.ToolStripButton1.PerformClick()
+        Answer(ChooseFile(file, 4))
+        f.MnSaveAs.PerformClick()
+        f.MnReplace.PerformClick()
+        Dim rp As garrora.FindReplaceForm = Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single()
+        rp.chkMatchCase.Checked = True
+        rp.txtSearchTerm.Text = "a"
+        rp.txtReplacementText.Text = " e "
+        rp.Button4.PerformClick()
+        Assert.Equal("e cet" & vbLf & "A bet" & vbLf & "e ret", f.EditorBox.Text)
+        rp.chkMatchCase.Checked = False
+        rp.txtSearchTerm.Text = "R"
+        rp.txtReplacementText.Text = "h"
+        rp.Button4.PerformClick()
+        rp.Close()
+        Assert.Equal("e cet" & vbLf & "A bet" & vbLf & "e het", f.EditorBox.Text)
+        f.EditorBox.Select(2, 3)
+        Assert.True(f.EditorBox.SelectionFont.Bold)
+        f.MnSave.PerformClick()
+        Dim saved As New RichTextBox
+        saved.LoadFile(file)
+        Assert.Equal(f.EditorBox.Text, saved.Text.TrimEnd(ControlChars.Lf))
     End Sub
 
     <Fact>
@@ -129,12 +164,9 @@ Public Class EditTests
         For Each button As ToolStripButton In {f.ToolStripButton1, f.ToolStripButton2, f.ToolStripButton3, f.ToolStripButton8}
             button.PerformClick()
         Next
-        Assert.True(f.EditorBox.SelectionFont.Strikeout)
-        Assert.False(f.EditorBox.SelectionFont.Bold)
-        f.ToolStripButton8.PerformClick()
-        Assert.Equal(FontStyle.Regular, f.EditorBox.SelectionFont.Style)
+        Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, f.EditorBox.SelectionFont.Style)
         f.ToolStripButton1.PerformClick()
-        Assert.True(f.EditorBox.SelectionFont.Bold)
+        Assert.Equal(FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, f.EditorBox.SelectionFont.Style)
 
         f.ToolStripButton6.PerformClick()
         Assert.Equal(HorizontalAlignment.Center, f.EditorBox.SelectionAlignment)
