@@ -333,6 +333,10 @@ Partial Public Class Form1
             PrintDialog1.AllowSomePages = True
             If PrintDialog1.ShowDialog = DialogResult.OK Then
                 PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
+                ' A plain controller: Print Preview may have left its own on the document, and
+                ' Mono's print dialog one with a status window, which a later preview would print
+                ' through.
+                PrintDocument1.PrintController = New StandardPrintController
                 PrintDocument1.Print()
             End If
         Catch ex As Exception

@@ -94,22 +94,34 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Draws as many of the lines as fit inside the margins, from Counter, the number of lines
-    ''' already printed. Counter goes back to 0 after the last page, so the next print starts again
+    ''' already printed, on the page after PageNumber. When the user chose some pages, the lines of
+    ''' earlier pages are passed over without drawing and printing stops after the last page chosen.
+    ''' Counter and PageNumber go back to 0 after the last page, so the next print starts again
     ''' from the first page.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim lines() As String = EditorBox.Lines
+        Dim settings As Printing.PrinterSettings = PrintDocument1.PrinterSettings
+        Dim somePages As Boolean = settings.PrintRange = Printing.PrintRange.SomePages
+        Dim draw As Boolean
         ' The page is drawn in points; the margins are in hundredths of an inch, 72 points an inch.
         e.Graphics.PageUnit = GraphicsUnit.Point
         Dim lineHeight As Single = EditorBox.Font.GetHeight(e.Graphics)
-        Dim y As Single = e.MarginBounds.Top * 0.72F
-        Do While Counter < lines.Length AndAlso y + lineHeight <= e.MarginBounds.Bottom * 0.72F
-            e.Graphics.DrawString(lines(Counter), EditorBox.Font, Brushes.Black, e.MarginBounds.Left * 0.72F, y)
-            Counter += 1
-            y += lineHeight
-        Loop
-        e.HasMorePages = Counter < lines.Length
-        If Not e.HasMorePages Then Counter = 0
+        Do
+            PageNumber += 1
+            draw = Not somePages OrElse PageNumber >= settings.FromPage
+            Dim y As Single = e.MarginBounds.Top * 0.72F
+            Do While Counter < lines.Length AndAlso y + lineHeight <= e.MarginBounds.Bottom * 0.72F
+                If draw Then e.Graphics.DrawString(lines(Counter), EditorBox.Font, Brushes.Black, e.MarginBounds.Left * 0.72F, y)
+                Counter += 1
+                y += lineHeight
+            Loop
+        Loop Until draw OrElse Counter >= lines.Length
+        e.HasMorePages = Counter < lines.Length AndAlso Not (somePages AndAlso PageNumber >= settings.ToPage)
+        If Not e.HasMorePages Then
+            Counter = 0
+            PageNumber = 0
+        End If
     End Sub
 
     Private Sub ContextMenuStrip1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextMenuStrip1.Click

@@ -79,6 +79,7 @@ Partial Public Class Form1
     ''' </summary>
     Dim PreparePrintDocument() As PrintDocument
     Public Shared Counter As Integer
+    Dim PageNumber As Integer
     Dim text1 As New TextBox
     Dim wholetext As String
     Dim EncodedText As String

@@ -10,30 +10,66 @@ Public Class PrintTests
         Return f
     End Function
 
+    Private Shared ReadOnly Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    Private Shared Function Pdfs() As String()
+        Return If(Directory.Exists(Folder), Directory.GetFiles(Folder), {})
+    End Function
+
+    ''' <summary>The PDFs printed since those given, once there are this many, or after 30 s.</summary>
+    Private Shared Function PrintedSince(ByVal before As String(), ByVal count As Integer) As String()
+        Dim printed As String() = {}
+        For i As Integer = 1 To 60
+            printed = Pdfs().Except(before).ToArray()
+            If printed.Length >= count Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Threading.Thread.Sleep(1000)
+        Return printed
+    End Function
+
+    Private Shared Function PageCount(ByVal pdf As String) As Integer
+        Return Integer.Parse(Run("pdfinfo", """" & pdf & """").Split(ControlChars.Lf).First(Function(l) l.StartsWith("Pages:")).Substring(6).Trim())
+    End Function
+
+    Private Shared Function LinesOf(ByVal pdf As String) As String()
+        Return Run("pdftotext", """" & pdf & """ -").Split(ControlChars.Lf, ControlChars.FormFeed).Where(Function(l) l.StartsWith("line")).ToArray()
+    End Function
+
     <Fact>
     Public Sub PrintWritesTheTextOnSeveralPagesTheSameEachTime()
-        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Dim before As String() = If(Directory.Exists(folder), Directory.GetFiles(folder), {})
+        Dim before As String() = Pdfs()
         Dim f As garrora.Form1 = Document()
         Answer(Click("OK"))
         f.MnPrint.PerformClick()
         Answer(Click("OK"))
         f.TPrint.PerformClick()
-        Dim printed As String() = {}
-        For i As Integer = 1 To 60
-            printed = If(Directory.Exists(folder), Directory.GetFiles(folder).Except(before).ToArray(), {})
-            If printed.Length = 2 Then Exit For
-            Threading.Thread.Sleep(500)
-        Next
+        Dim printed As String() = PrintedSince(before, 2)
         Assert.Equal(2, printed.Length)
-        Threading.Thread.Sleep(1000)
-        Dim pages = printed.Select(Function(pdf) Run("pdfinfo", """" & pdf & """").Split(ControlChars.Lf).First(Function(l) l.StartsWith("Pages:"))).ToArray()
-        Assert.True(Integer.Parse(pages(0).Substring(6).Trim()) > 1, pages(0))
-        Assert.Equal(pages(0), pages(1))
+        Assert.True(PageCount(printed(0)) > 1, PageCount(printed(0)) & " pages")
+        Assert.Equal(PageCount(printed(0)), PageCount(printed(1)))
         For Each pdf As String In printed
-            Dim text As String() = Run("pdftotext", """" & pdf & """ -").Split(ControlChars.Lf, ControlChars.FormFeed).Where(Function(l) l.StartsWith("line")).ToArray()
-            Assert.Equal(Enumerable.Range(1, 150).Select(Function(i) "line " & i), text)
+            Assert.Equal(Enumerable.Range(1, 150).Select(Function(i) "line " & i), LinesOf(pdf))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub PrintOfSomePagesGivesOnlyThosePages()
+        Dim before As String() = Pdfs()
+        Dim f As garrora.Form1 = Document()
+        Answer(Sub(box)
+                   Dim range As GroupBox = Controls(box).OfType(Of GroupBox)().First(Function(g) g.Text = "Print range")
+                   range.Controls.OfType(Of RadioButton)().First(Function(r) r.Text = "Pa&ges").Checked = True
+                   Dim pages As TextBox() = range.Controls.OfType(Of TextBox)().OrderBy(Function(t) t.Left).ToArray()
+                   pages(0).Text = "2"
+                   pages(1).Text = "2"
+                   Click("OK")(box)
+               End Sub)
+        f.MnPrint.PerformClick()
+        Dim printed As String() = PrintedSince(before, 1)
+        Assert.Single(printed)
+        Assert.Equal(1, PageCount(printed(0)))
+        Assert.Equal(Enumerable.Range(73, 72).Select(Function(i) "line " & i), LinesOf(printed(0)))
     End Sub
 
     <Fact>
@@ -45,6 +81,34 @@ Public Class PrintTests
         f.PrevewToolStripMenuItem.PerformClick()
         Assert.Single(shown)
         Assert.True(pages > 1, pages & " pages")
+    End Sub
+
+    ''' <summary>Shows Print Preview and tells whether it drew a white page on its grey.</summary>
+    Private Shared Function PreviewShowsAPage(ByVal f As garrora.Form1) As Boolean
+        Dim shown As Boolean = False
+        Answer(Sub(box)
+                   Dim preview As PrintPreviewControl = Controls(box).OfType(Of PrintPreviewControl)().Single()
+                   Using shot As New Bitmap(preview.Width, preview.Height)
+                       preview.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+                       shown = Enumerable.Range(0, shot.Height).Any(Function(y) shot.GetPixel(shot.Width \ 2, y).ToArgb() = Color.White.ToArgb())
+                   End Using
+                   box.Close()
+               End Sub)
+        f.PrintPreviewButton2.PerformClick()
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub PrintAndPreviewWorkInEitherOrder()
+        Dim before As String() = Pdfs()
+        Dim f As garrora.Form1 = Document()
+        Assert.True(PreviewShowsAPage(f), "the first preview shows no page")
+        Answer(Click("OK"))
+        f.MnPrint.PerformClick()
+        Assert.Single(PrintedSince(before, 1))
+        Assert.True(PreviewShowsAPage(f), "the preview after a print shows no page")
+        Threading.Thread.Sleep(5000)
+        Assert.Single(Pdfs().Except(before))
     End Sub
 
     <Fact>
