@@ -304,7 +304,9 @@ Partial Public Class Form1
 
             If My.Application.CommandLineArgs Is Nothing Then
             Else
-                ' All arguments are joined into one string with nothing between them.
+                ' All arguments are joined into one string with nothing between them. Load runs
+                ' again when the window is recreated, so arg starts empty.
+                arg = ""
                 For Each arg2 As String In My.Application.CommandLineArgs
                     arg += arg2
                 Next
@@ -456,10 +458,11 @@ Partial Public Class Form1
             Dim tc As Long = Environment.TickCount
             Dim up As Long = tc \ 1000
             If arg = "/v4sample" Or up < 50 Then
-                ' Close goes through FormClosing, which hides the form instead of closing it
-                ' unless allowClose is set.
-                Me.Close()
+                ' Leaving the taskbar can recreate the window, so it comes first, while the form
+                ' still shows. Close goes through FormClosing, which hides the form instead of
+                ' closing it unless allowClose is set.
                 Me.ShowInTaskbar = False
+                Me.Close()
                 NotifyIcon1.Visible = True
                 Me.Visible = False
                 aboutshow.Show()
@@ -488,7 +491,7 @@ Partial Public Class Form1
                     NotifyIcon1.Icon = My.Resources.fav3
                 Else
                     NotifyIcon1.Icon = My.Resources.favi
-                    IconFrame = 0
+                    IconFrame = -1
                 End If
                 IconFrame += 1
             Else

@@ -56,6 +56,11 @@ Public Class TrayTests
         Return Nothing
     End Function
 
+    ''' <summary>The colour of the icon, each frame's placeholder being a square of its own shade.</summary>
+    Private Shared Function ShadeOf(ByVal icon As Icon) As Integer
+        Return icon.ToBitmap().GetPixel(8, 8).ToArgb()
+    End Function
+
     Private Shared Sub Wait(ByVal seconds As Double)
         Dim until As Date = Date.Now.AddSeconds(seconds)
         Do While Date.Now < until
@@ -68,6 +73,7 @@ Public Class TrayTests
         Dim f As garrora.Form1 = StartEditor("/v4sample")
         Wait(0.5)
         Assert.False(f.Visible)
+        Assert.False(Mapped("0x" & f.Handle.ToString("x")), "the hidden start left the window on screen")
         Assert.True(Application.OpenForms.OfType(Of garrora.aboutshow)().Single().Visible)
         Assert.Equal("", f.EditorBox.Text)
         f.ToolStripMenuItem1.PerformClick()
@@ -136,16 +142,17 @@ Public Class TrayTests
     End Sub
 
     <Fact>
-    Public Sub TheTrayIconStepsWhileTheWindowShowsAndStopsWhenHidden()
+    Public Sub TheTrayIconStepsThroughItsFramesWhileTheWindowShowsAndStopsWhenHidden()
         Dim f As garrora.Form1 = StartEditor()
-        Assert.True(f.Timer2.Enabled)
-        Dim frame As Icon = f.NotifyIcon1.Icon
-        Wait(1.2)
-        Assert.NotSame(frame, f.NotifyIcon1.Icon)
+        Dim shown As New List(Of Integer)
+        AddHandler f.Timer2.Tick, Sub() shown.Add(ShadeOf(f.NotifyIcon1.Icon))
+        Wait(6)
+        Dim frames As Integer() = {garrora.My.Resources.fav1, garrora.My.Resources.fav2, garrora.My.Resources.fav3, garrora.My.Resources.favi}.Select(AddressOf ShadeOf).ToArray()
+        Assert.Equal(frames.Concat(frames), shown.Take(8))
         f.Hide()
         Wait(1.2)
         Assert.False(f.Timer2.Enabled)
-        frame = f.NotifyIcon1.Icon
+        Dim frame As Icon = f.NotifyIcon1.Icon
         Wait(1.2)
         Assert.Same(frame, f.NotifyIcon1.Icon)
     End Sub
