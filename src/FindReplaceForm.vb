@@ -17,15 +17,8 @@ Public Class FindReplaceForm
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim currentLocation As Integer
-        Dim searchString As Microsoft.VisualBasic.CompareMethod
 
-        ' Binary compares case-sensitively; Text ignores case.
-        If chkMatchCase.Checked = True Then
-            searchString = CompareMethod.Binary
-        Else : searchString = CompareMethod.Text
-        End If
-
-        currentLocation = InStr(1, Form1.EditorBox.Text, txtSearchTerm.Text, searchString)
+        currentLocation = InStr(1, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod())
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -43,18 +36,12 @@ Public Class FindReplaceForm
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         Dim currentLocation As Integer
-        Dim searchString As Microsoft.VisualBasic.CompareMethod
         ' SelectionStart is 0-based and InStr is 1-based. Adding 2 starts one character past the
         ' current match so it is not found again. For example, a selection at index 4 searches
         ' from position 6.
         currentLocation = Form1.EditorBox.SelectionStart + 2
 
-        If chkMatchCase.Checked = True Then
-            searchString = CompareMethod.Binary
-        Else : searchString = CompareMethod.Text
-        End If
-
-        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, searchString))
+        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod()))
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -69,7 +56,6 @@ Public Class FindReplaceForm
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         Dim currentLocation As Integer
-        Dim searchString As Microsoft.VisualBasic.CompareMethod
 
         ' Text is replaced only when something is selected, so a first click just searches.
         If Form1.EditorBox.SelectedText.Length <> 0 Then
@@ -77,12 +63,7 @@ Public Class FindReplaceForm
         End If
         currentLocation = Form1.EditorBox.SelectionStart + 2
 
-        If chkMatchCase.Checked = True Then
-            searchString = CompareMethod.Binary
-        Else : searchString = CompareMethod.Text
-        End If
-
-        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, searchString))
+        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod()))
         If currentLocation = 0 Then
             MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -102,22 +83,16 @@ Public Class FindReplaceForm
         selectionStartCache = Form1.EditorBox.SelectionStart
         selectionLengthCache = Form1.EditorBox.SelectionLength
 
-        Dim searchString As Microsoft.VisualBasic.CompareMethod
-        If chkMatchCase.Checked = True Then
-            searchString = CompareMethod.Binary
-        Else : searchString = CompareMethod.Text
-        End If
-
         ' Each match in the text is selected and replaced in place, so the formatting stays and
         ' the document is left changed. Both terms lose leading and trailing spaces first, and
         ' the search goes on after each replacement, so it is not matched again.
         Dim findText As String = Trim(txtSearchTerm.Text)
         Dim replaceText As String = Trim(txtReplacementText.Text)
-        Dim currentLocation As Integer = InStr(1, Form1.EditorBox.Text, findText, searchString)
+        Dim currentLocation As Integer = InStr(1, Form1.EditorBox.Text, findText, SearchMethod())
         Do While currentLocation > 0 AndAlso findText <> ""
             Form1.EditorBox.Select(currentLocation - 1, findText.Length)
             Form1.EditorBox.SelectedText = replaceText
-            currentLocation = InStr(currentLocation + replaceText.Length, Form1.EditorBox.Text, findText, searchString)
+            currentLocation = InStr(currentLocation + replaceText.Length, Form1.EditorBox.Text, findText, SearchMethod())
         Loop
         ' Replacing moves the selection, so the cached offsets are put back.
         Form1.EditorBox.SelectionStart = selectionStartCache
@@ -130,6 +105,16 @@ Public Class FindReplaceForm
 
     End Sub
 
+
+    ''' <summary>
+    ''' The comparison that Match Case asks for: Binary compares case-sensitively; Text ignores case.
+    ''' </summary>
+    Private Function SearchMethod() As CompareMethod
+        If chkMatchCase.Checked = True Then
+            Return CompareMethod.Binary
+        End If
+        Return CompareMethod.Text
+    End Function
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Static timerPass As Integer
