@@ -463,7 +463,6 @@ Partial Public Class Form1
 
 
                             End If
-                            EditorBox.Modified = False
                             Me.Close()
 
                         End If
