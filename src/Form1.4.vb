@@ -678,6 +678,9 @@ Partial Public Class Form1
 
 
     Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
+        ' the selection is set again; on Windows this selects what is already selected.
+        EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
         ' SelectionFont is Nothing when the selection mixes fonts, and then nothing changes.
         If Not EditorBox.SelectionFont Is Nothing
             Dim currentFont As Font = EditorBox.SelectionFont

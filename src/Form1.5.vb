@@ -2,6 +2,9 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
+        ' the selection is set again; on Windows this selects what is already selected.
+        EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
 
         ' SelectionFont is Nothing when the selection mixes fonts, so the toggle is skipped rather
         ' than applied to only part of it.
@@ -27,6 +30,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+        ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
+        ' the selection is set again; on Windows this selects what is already selected.
+        EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
 
         If EditorBox.SelectionFont Is Nothing = False Then
             Dim currentFont As Font = EditorBox.SelectionFont
@@ -49,6 +55,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+        ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
+        ' the selection is set again; on Windows this selects what is already selected.
+        EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
 
         If EditorBox.SelectionFont Is Nothing = False Then
             Dim currentFont As Font = EditorBox.SelectionFont
