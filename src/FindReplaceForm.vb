@@ -57,11 +57,12 @@ Public Class FindReplaceForm
 
         Dim currentLocation As Integer
 
-        ' Text is replaced only when something is selected, so a first click just searches.
-        If Form1.EditorBox.SelectedText.Length <> 0 Then
+        ' Text is replaced only when the selection is the search term, so a first click just
+        ' searches. The search then starts at the caret, so a match right after it is found.
+        If Form1.EditorBox.SelectedText.Length <> 0 AndAlso StrComp(Form1.EditorBox.SelectedText, txtSearchTerm.Text, SearchMethod()) = 0 Then
             Form1.EditorBox.SelectedText = txtReplacementText.Text
         End If
-        currentLocation = Form1.EditorBox.SelectionStart + 2
+        currentLocation = Form1.EditorBox.SelectionStart + 1
 
         currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod()))
         If currentLocation = 0 Then
