@@ -453,11 +453,13 @@ Partial Public Class Form1
 
     Private Sub Form1_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
-            ' TickCount is in milliseconds since startup, so up is in seconds. Within the first 50
-            ' seconds, or with the "/v4sample" argument, the form starts hidden in the tray.
-            Dim tc As Long = Environment.TickCount
+            ' TickCount is in milliseconds since startup, and turns negative after about 25 days, so
+            ' it is read unsigned; up is in seconds. Within the first 50 seconds, unless a file was
+            ' given (closing its window ends the program), or with the "/v4sample" argument, the
+            ' form starts hidden in the tray.
+            Dim tc As Long = Environment.TickCount And &HFFFFFFFFL
             Dim up As Long = tc \ 1000
-            If arg = "/v4sample" Or up < 50 Then
+            If arg = "/v4sample" Or (up < 50 And Not cmd) Then
                 ' Leaving the taskbar can recreate the window, so it comes first, while the form
                 ' still shows. Close goes through FormClosing, which hides the form instead of
                 ' closing it unless allowClose is set.
