@@ -617,13 +617,14 @@ Partial Public Class Form1
 
     Private Sub ContextMenuStrip2_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip2.Opening
         Try
-            ' The Undo item follows CanUndo each time the menu opens.
+            ' The Undo item follows CanUndo, and Select All CanSelect, each time the menu opens.
             If EditorBox.CanUndo = True
                 UndoToolStripMenuItem.Enabled = True
 
             ElseIf EditorBox.CanUndo = False
                 UndoToolStripMenuItem.Enabled = False
-            ElseIf EditorBox.CanSelect= True
+            End If
+            If EditorBox.CanSelect= True
                 SelectAllToolStripMenuItem.Enabled=True
                 elseif EditorBox.CanSelect= false
                 SelectAllToolStripMenuItem.Enabled=false
