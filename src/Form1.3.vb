@@ -70,6 +70,7 @@ Partial Public Class Form1
                             EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.PlainText)
                             EditorBox.Modified = False
                             EditorBox.Text = text1.Text
+                            Me.Text = System.IO.Path.GetFileNameWithoutExtension(CurrentFilePath)
                         Case ".rtf"
 
                             EditorBox.SaveFile(CurrentFilePath, RichTextBoxStreamType.RichText)
