@@ -85,7 +85,7 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub FindNextAsksOnceThenSelectsEachNextMatchUntilTheLast()
+    Public Sub FindNextAsksOnceThenSelectsEachNextMatchUntilTheLastFollowingMatchCase()
         Dim f As garrora.Form1 = Editor(Sample)
         Dim boxes As List(Of String) = Answer(Type("cat", "OK"))
         f.MnFindNext.PerformClick()
@@ -99,6 +99,14 @@ Public Class EditTests
         f.MnFindNext.PerformClick()
         Assert.Equal({"No More Matches"}, boxes)
         Assert.Equal({8, 3}, Selected(f))
+
+        f.MnReplace.PerformClick()
+        Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single().chkMatchCase.Checked = True
+        f.EditorBox.Select(4, 3)
+        boxes = Answer(Click("OK"))
+        f.MnFindNext.PerformClick()
+        Assert.Equal({"No More Matches"}, boxes)
+        Application.OpenForms.OfType(Of garrora.FindReplaceForm)().Single().Close()
     End Sub
 
     <Fact>
