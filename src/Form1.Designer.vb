@@ -48,9 +48,9 @@ Partial Public Class Form1
         Me.TPrint = New System.Windows.Forms.ToolStripButton()
         Me.PrintPreviewButton2 = New System.Windows.Forms.ToolStripButton()
         Me.toolStripSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.TCut = New System.Windows.Forms.ToolStripButton()
-        Me.TCopy = New System.Windows.Forms.ToolStripButton()
-        Me.TPaste = New System.Windows.Forms.ToolStripButton()
+        Me.TNew = New System.Windows.Forms.ToolStripButton()
+        Me.TPageSetup = New System.Windows.Forms.ToolStripButton()
+        Me.TTextColor = New System.Windows.Forms.ToolStripButton()
         Me.TSpeaking = New System.Windows.Forms.ToolStripButton()
         Me.toolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
         Me.FindButton = New System.Windows.Forms.ToolStripButton()
@@ -182,14 +182,14 @@ Partial Public Class Form1
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TCut, Me.TSave, Me.TPrint, Me.PrintPreviewButton2, Me.TCopy, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton2, Me.toolStripSeparator6, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton8, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.TPaste, Me.TSpeaking})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TNew, Me.TSave, Me.TPrint, Me.PrintPreviewButton2, Me.TPageSetup, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton2, Me.toolStripSeparator6, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton8, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.TTextColor, Me.TSpeaking})
         Me.ToolStrip1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStrip1.Name = "ToolStrip1"
-        Me.TCut.Text = "New"
+        Me.TNew.Text = "New"
         Me.TSave.Text = "Save"
         Me.TPrint.Text = "Print"
         Me.PrintPreviewButton2.Text = "Preview"
-        Me.TCopy.Text = "Page Setup"
+        Me.TPageSetup.Text = "Page Setup"
         Me.cut.Text = "Cut"
         Me.copy.Text = "Copy"
         Me.paste.Text = "Paste"
@@ -205,7 +205,7 @@ Partial Public Class Form1
         Me.ToolStripButton5.Text = "Left"
         Me.ToolStripButton6.Text = "Center"
         Me.ToolStripButton7.Text = "Right"
-        Me.TPaste.Text = "Text Color"
+        Me.TTextColor.Text = "Text Color"
         Me.TSpeaking.Text = "Speak"
         '
         'StatusStrip1
@@ -359,9 +359,9 @@ Partial Public Class Form1
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents TPrint As System.Windows.Forms.ToolStripButton
     Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents TCut As System.Windows.Forms.ToolStripButton
-    Friend WithEvents TCopy As System.Windows.Forms.ToolStripButton
-    Friend WithEvents TPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TPageSetup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TTextColor As System.Windows.Forms.ToolStripButton
     Friend WithEvents toolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents TSpeaking As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel

@@ -87,14 +87,14 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub TCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCut.Click
+    Private Sub TNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TNew.Click
         MnNew_Click(sender, e)
     End Sub
 
-    Private Sub TCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCopy.Click
+    Private Sub TPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPageSetup.Click
         ToolStripMenuItem4_Click(sender, e)
     End Sub
-    Private Sub TPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPaste.Click
+    Private Sub TTextColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TTextColor.Click
         MnColor_Click(sender, e)
     End Sub
     Private Sub TSpeaking_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSpeaking.Click

@@ -185,7 +185,7 @@ Public Class EditTests
 
         f.ColorDialog1.Color = Color.Red
         Answer(Click("OK"))
-        f.TPaste.PerformClick()
+        f.TTextColor.PerformClick()
         Assert.Equal(Color.Red.ToArgb(), f.EditorBox.SelectionColor.ToArgb())
         f.ColorDialog1.Color = Color.Yellow
         Answer(Click("OK"))

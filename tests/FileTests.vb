@@ -76,7 +76,7 @@ Public Class FileTests
     Public Sub NewAsksToSaveThenClearsTheDocument()
         Dim f As garrora.Form1 = Typed("draft")
         Dim asked As List(Of String) = Answer(Click("No"))
-        f.TCut.PerformClick()
+        f.TNew.PerformClick()
         Assert.Single(asked)
         Assert.Equal("", f.EditorBox.Text)
         Assert.Equal("New garroRa Document", f.Text)

@@ -118,7 +118,7 @@ Public Class PrintTests
                    Controls(box).First(Function(c) c.Name = "textbox_left").Text = "40"
                    Click("OK")(box)
                End Sub)
-        f.TCopy.PerformClick()
+        f.TPageSetup.PerformClick()
         Assert.Equal(157, f.PrintDocument1.DefaultPageSettings.Margins.Left)
     End Sub
 End Class
