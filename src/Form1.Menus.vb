@@ -654,7 +654,7 @@ Partial Public Class Form1
 
 #End Region
 #Region " RichTextBox based countin"
-    Private Sub RTB_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditorBox.TextChanged
+    Private Sub EditorBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditorBox.TextChanged
         Try
             EditorBox.AutoSize = True
             ' Text.Count counts UTF-16 code units, line breaks included, and it is recomputed on

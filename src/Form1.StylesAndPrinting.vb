@@ -161,7 +161,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RTB_VScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditorBox.VScroll
+    Private Sub EditorBox_VScroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditorBox.VScroll
 
     End Sub
 End Class
