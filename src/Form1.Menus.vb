@@ -206,14 +206,14 @@ Partial Public Class Form1
     Private Sub MnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnNew.Click
         Try
 
-            Dim slv As Integer
+            Dim answer As Integer
             Dim extension As String
             If EditorBox.Text = Nothing Then
             ElseIf EditorBox.Modified = True Then
                 ' MsgBox returns an Integer, compared against vbYes.
-                slv = MsgBox("Do you want to Save changes?", MsgBoxStyle.YesNo)
+                answer = MsgBox("Do you want to Save changes?", MsgBoxStyle.YesNo)
 
-                If slv = vbYes Then
+                If answer = vbYes Then
                     If CurrentFilePath > "" Then
 
                         extension = System.IO.Path.GetExtension(CurrentFilePath)
@@ -350,15 +350,15 @@ Partial Public Class Form1
 
         Try
 
-            Dim slv As Integer
+            Dim answer As Integer
             Dim extension As String
             NotifyIcon1.Icon = My.Resources.favi
             ' Modified is checked before anything else, so a clean document goes straight to the
             ' exit prompt.
             If EditorBox.Modified = True Then
 
-                slv = MessageBox.Show("Do you want to Save changes?", "", MessageBoxButtons.YesNo)
-                If slv = vbYes Then
+                answer = MessageBox.Show("Do you want to Save changes?", "", MessageBoxButtons.YesNo)
+                If answer = vbYes Then
                     If CurrentFilePath > "" Then
 
                         extension = System.IO.Path.GetExtension(CurrentFilePath)
@@ -469,7 +469,7 @@ Partial Public Class Form1
                         End If
 
                     End If
-                ElseIf slv = vbNo Then
+                ElseIf answer = vbNo Then
                     ' With cmd False, answering No clears the text and both dialogs' file names,
                     ' then closes the form to the tray.
                     If cmd = True Then
@@ -488,9 +488,9 @@ Partial Public Class Form1
 
             ElseIf EditorBox.Modified = False Then
 
-                slv = MessageBox.Show("Do you want to exit?", "", MessageBoxButtons.YesNo)
+                answer = MessageBox.Show("Do you want to exit?", "", MessageBoxButtons.YesNo)
                 NotifyIcon1.Icon = My.Resources.favi
-                If slv = vbYes Then
+                If answer = vbYes Then
                     If cmd = True Then
                         End
 

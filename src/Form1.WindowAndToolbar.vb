@@ -688,17 +688,17 @@ Partial Public Class Form1
         ' SelectionFont is Nothing when the selection mixes fonts, and then nothing changes.
         If Not EditorBox.SelectionFont Is Nothing
             Dim currentFont As Font = EditorBox.SelectionFont
-            Dim ff As System.Drawing.FontStyle
+            Dim newFontStyle As System.Drawing.FontStyle
             ' Bold is toggled and the selection's other styles, such as italic, are kept.
             If EditorBox.SelectionFont.Bold
-                ff = currentFont.Style And Not FontStyle.Bold
+                newFontStyle = currentFont.Style And Not FontStyle.Bold
             Else
-                ff = currentFont.Style Or FontStyle.Bold
+                newFontStyle = currentFont.Style Or FontStyle.Bold
             end if
             EditorBox.SelectionFont = New Font( _
                 currentFont.FontFamily, _
                 currentFont.Size, _
-                ff _
+                newFontStyle _
              )
         End If
 
