@@ -20,7 +20,7 @@ Public Class FindReplaceForm
 
         currentLocation = InStr(1, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod())
         If currentLocation = 0 Then
-            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("String: '" + txtSearchTerm.Text + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             ' InStr returns a 1-based position, so subtracting 1 gives the 0-based index Select
             ' expects. A match at the very start returns 1 and selects from 0.
@@ -41,9 +41,9 @@ Public Class FindReplaceForm
         ' from position 6.
         currentLocation = Form1.EditorBox.SelectionStart + 2
 
-        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod()))
+        currentLocation = InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod())
         If currentLocation = 0 Then
-            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("String: '" + txtSearchTerm.Text + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Form1.EditorBox.Select(currentLocation - 1, txtSearchTerm.Text.Length)
             Form1.EditorBox.ScrollToCaret()
@@ -64,9 +64,9 @@ Public Class FindReplaceForm
         End If
         currentLocation = Form1.EditorBox.SelectionStart + 1
 
-        currentLocation = (InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod()))
+        currentLocation = InStr(currentLocation, Form1.EditorBox.Text, txtSearchTerm.Text, SearchMethod())
         If currentLocation = 0 Then
-            MessageBox.Show("String: '" + txtSearchTerm.Text.ToString + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("String: '" + txtSearchTerm.Text + "'not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Form1.EditorBox.Select(currentLocation - 1, txtSearchTerm.Text.Length)
             Form1.EditorBox.ScrollToCaret()

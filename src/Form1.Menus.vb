@@ -53,7 +53,7 @@ Partial Public Class Form1
                             ' run between the swap and the restore. If SaveFile throws, the
                             ' restore is skipped and the box keeps the encoded text.
                             text1.Text = EditorBox.Text
-                            Me.Text = (("Saving your file..."))
+                            Me.Text = "Saving your file..."
                             Dim b As Char
                             EncodedText = ""
                             For Each b In text1.Text
@@ -91,7 +91,7 @@ Partial Public Class Form1
                         ' Lets pending window messages, such as the closed dialog's repaint, run
                         ' before the title changes.
                         Application.DoEvents()
-                        Me.Text = (("saving your file..."))
+                        Me.Text = "saving your file..."
                         Dim b As Char
                         EncodedText = ""
                         For Each b In text1.Text
@@ -150,7 +150,7 @@ Partial Public Class Form1
                     If _saveDialog.FilterIndex = 2 Then
                         text1.Text = EditorBox.Text
                         Application.DoEvents()
-                        Me.Text = (("saving your file..."))
+                        Me.Text = "saving your file..."
                         Dim b As Char
                         EncodedText = ""
                         For Each b In text1.Text
@@ -223,7 +223,7 @@ Partial Public Class Form1
                         Select Case extension
                             Case ".vis"
                                 text1.Text = EditorBox.Text
-                                Me.Text = (("Saving your file..."))
+                                Me.Text = "Saving your file..."
                                 Dim b As Char
                                 EncodedText = ""
                                 For Each b In text1.Text
@@ -253,7 +253,7 @@ Partial Public Class Form1
                             If _saveDialog.FilterIndex = 2 Then
                                 text1.Text = EditorBox.Text
                                 Application.DoEvents()
-                                Me.Text = (("saving your file..."))
+                                Me.Text = "saving your file..."
                                 Dim b As Char
                                 EncodedText = ""
                                 For Each b In text1.Text
@@ -368,7 +368,7 @@ Partial Public Class Form1
                         Select Case extension
                             Case ".vis"
                                 text1.Text = EditorBox.Text
-                                Me.Text = (("Saving your file..."))
+                                Me.Text = "Saving your file..."
                                 Dim b As Char
                                 EncodedText = ""
                                 For Each b In text1.Text
@@ -409,7 +409,7 @@ Partial Public Class Form1
                                 Dim b As Char
                                 text1.Text = EditorBox.Text
                                 Application.DoEvents()
-                                Me.Text = (("Saving your file..."))
+                                Me.Text = "Saving your file..."
                                 EncodedText = ""
                                 For Each b In text1.Text
 
@@ -559,7 +559,7 @@ Partial Public Class Form1
 
                 ' InStr is 1-based and returns 0 when no match is found. CompareMethod.Text
                 ' ignores case.
-                Dim startPos As Integer = InStr(1, EditorBox.Text.ToString, txt.ToString, cm)
+                Dim startPos As Integer = InStr(1, EditorBox.Text, txt, cm)
                 If startPos = 0 Then
                     MessageBox.Show("inputed string: '" & txt & "'is not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub

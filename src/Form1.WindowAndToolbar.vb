@@ -32,7 +32,7 @@ Partial Public Class Form1
                 End If
                 ' InStr is 1-based and returns 0 when there is no match, so the 0-based Select
                 ' call below uses pos - 1.
-                Dim pos As Integer = InStr(1, EditorBox.Text.ToString(), txt.ToString(), comparison)
+                Dim pos As Integer = InStr(1, EditorBox.Text, txt, comparison)
                 If pos = 0
                     MessageBox.Show("inputed string: '" & txt & "'is not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
@@ -56,7 +56,7 @@ Partial Public Class Form1
             End If
             ' Binary comparison is case-sensitive and Text comparison is not, so the match-case
             ' checkbox decides whether "Abc" matches "abc".
-            i = InStr(i, EditorBox.Text, txt.ToString(), comparison1)
+            i = InStr(i, EditorBox.Text, txt, comparison1)
             If i = 0
                 MessageBox.Show("Inputed String: '" & txt & "'not found", "No More Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -145,7 +145,7 @@ Partial Public Class Form1
                                 Me.EncodedText = String.Empty
                                 For Each ch As Char In text1.Text
                                     CharCount += 1
-                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by valnovia telrozo:"
+                                    Me.EncodedText += System.Convert.ToInt32(ch) & ":Encoded by valnovia telrozo:"
                                 Next
                                 ' The box briefly holds the encoded text so that SaveFile writes
                                 ' it. text1 keeps the real text so it can be put back afterwards.
@@ -180,7 +180,7 @@ Partial Public Class Form1
                                 Me.EncodedText = String.Empty
                                 For Each ch As Char In text1.Text
                                     CharCount += 1
-                                    Me.EncodedText += CStr(System.Convert.ToInt32(ch)) & ":Encoded by valnovia telrozo:"
+                                    Me.EncodedText += System.Convert.ToInt32(ch) & ":Encoded by valnovia telrozo:"
                                 Next
                                 EditorBox.Text = EncodedText
                                 EditorBox.SaveFile(_saveDialog.FileName, RichTextBoxStreamType.PlainText)
@@ -300,7 +300,7 @@ Partial Public Class Form1
         EditorBox.Modified = False
         Try
             ' The balloon timeout is 3000 ms.
-            NotifyIcon1.ShowBalloonTip(CInt("3000"))
+            NotifyIcon1.ShowBalloonTip(3000)
             NotifyIcon1.BalloonTipTitle = "garroRa"
 
             If My.Application.CommandLineArgs Is Nothing Then
