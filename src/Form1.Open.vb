@@ -1,4 +1,3 @@
-Imports System.Drawing.Printing.PrintDocument
 Imports System.Drawing.Printing
 Imports System.IO
 

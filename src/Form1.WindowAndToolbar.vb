@@ -1,12 +1,10 @@
 Option Strict On
 Imports System.Drawing.Printing
 Imports System.Threading
-Imports System.Drawing.Font
 Imports System.IO
 
 Imports System.Media
 Imports System.Text
-Imports garrora.Form1
 Imports Microsoft.Win32
 Imports System.Windows.Forms
 Partial Public Class Form1
