@@ -46,7 +46,7 @@ Partial Public Class Form1
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.TSave = New System.Windows.Forms.ToolStripButton()
         Me.TPrint = New System.Windows.Forms.ToolStripButton()
-        Me.PrintPreviewButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.PrintPreviewButton = New System.Windows.Forms.ToolStripButton()
         Me.toolStripSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.TNew = New System.Windows.Forms.ToolStripButton()
         Me.TPageSetup = New System.Windows.Forms.ToolStripButton()
@@ -59,7 +59,7 @@ Partial Public Class Form1
         Me.paste = New System.Windows.Forms.ToolStripButton()
         Me.undo = New System.Windows.Forms.ToolStripButton()
         Me.redo = New System.Windows.Forms.ToolStripButton()
-        Me.DateTimeButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.DateTimeButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton()
@@ -182,13 +182,13 @@ Partial Public Class Form1
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TNew, Me.TSave, Me.TPrint, Me.PrintPreviewButton2, Me.TPageSetup, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton2, Me.toolStripSeparator6, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton8, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.TTextColor, Me.TSpeaking})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TNew, Me.TSave, Me.TPrint, Me.PrintPreviewButton, Me.TPageSetup, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton, Me.toolStripSeparator6, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton8, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.TTextColor, Me.TSpeaking})
         Me.ToolStrip1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.TNew.Text = "New"
         Me.TSave.Text = "Save"
         Me.TPrint.Text = "Print"
-        Me.PrintPreviewButton2.Text = "Preview"
+        Me.PrintPreviewButton.Text = "Preview"
         Me.TPageSetup.Text = "Page Setup"
         Me.cut.Text = "Cut"
         Me.copy.Text = "Copy"
@@ -196,7 +196,7 @@ Partial Public Class Form1
         Me.undo.Text = "Undo"
         Me.redo.Text = "Redo"
         Me.FindButton.Text = "Find"
-        Me.DateTimeButton2.Text = "Time/Date"
+        Me.DateTimeButton.Text = "Time/Date"
         Me.ToolStripButton1.Text = "Bold"
         Me.ToolStripButton2.Text = "Italic"
         Me.ToolStripButton3.Text = "Underline"

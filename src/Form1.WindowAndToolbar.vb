@@ -504,10 +504,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PrevewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevewToolStripMenuItem.Click
-        pp_Click(sender, e)
+        PrintPreviewButton_Click(sender, e)
     End Sub
 
-    Private Sub pp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewButton2.Click
+    Private Sub PrintPreviewButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewButton.Click
 
         Try
             PrintPreviewDialog1.Document = PrintDocument1
@@ -517,7 +517,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindButton.Click
+    Private Sub FindButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindButton.Click
         Try
 
                 MnFind_Click(sender, e)
@@ -566,7 +566,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub dt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimeButton2.Click
+    Private Sub DateTimeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimeButton.Click
          Try
              MnTimeDate_Click(sender, e)
          catch exp as Exception

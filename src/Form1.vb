@@ -40,14 +40,14 @@ Partial Public Class Form1
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents PrevewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
-    Friend WithEvents PrintPreviewButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintPreviewButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents FindButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents cut As System.Windows.Forms.ToolStripButton
     Friend WithEvents copy As System.Windows.Forms.ToolStripButton
     Friend WithEvents paste As System.Windows.Forms.ToolStripButton
     Friend WithEvents undo As System.Windows.Forms.ToolStripButton
     Friend WithEvents redo As System.Windows.Forms.ToolStripButton
-    Friend WithEvents DateTimeButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DateTimeButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton

@@ -57,7 +57,7 @@ Public Class EditTests
         f.MnDeselectAll.PerformClick()
         Assert.Equal(0, f.EditorBox.SelectionLength)
         f.EditorBox.Select(1, 0)
-        f.DateTimeButton2.PerformClick()
+        f.DateTimeButton.PerformClick()
         Dim inserted As String = f.EditorBox.Text.Substring(1, f.EditorBox.TextLength - 3)
         Assert.True(Date.Now - Date.Parse(inserted) < TimeSpan.FromMinutes(1), inserted)
         f.EditorBox.Select(1, f.EditorBox.TextLength - 3)

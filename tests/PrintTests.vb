@@ -94,7 +94,7 @@ Public Class PrintTests
                    End Using
                    box.Close()
                End Sub)
-        f.PrintPreviewButton2.PerformClick()
+        f.PrintPreviewButton.PerformClick()
         Return shown
     End Function
 
