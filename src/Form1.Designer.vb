@@ -60,14 +60,14 @@ Partial Public Class Form1
         Me.undo = New System.Windows.Forms.ToolStripButton()
         Me.redo = New System.Windows.Forms.ToolStripButton()
         Me.DateTimeButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton8 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton5 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton6 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton7 = New System.Windows.Forms.ToolStripButton()
+        Me.BoldButton = New System.Windows.Forms.ToolStripButton()
+        Me.ItalicButton = New System.Windows.Forms.ToolStripButton()
+        Me.UnderlineButton = New System.Windows.Forms.ToolStripButton()
+        Me.StrikeoutButton = New System.Windows.Forms.ToolStripButton()
+        Me.BulletsButton = New System.Windows.Forms.ToolStripButton()
+        Me.AlignLeftButton = New System.Windows.Forms.ToolStripButton()
+        Me.AlignCenterButton = New System.Windows.Forms.ToolStripButton()
+        Me.AlignRightButton = New System.Windows.Forms.ToolStripButton()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.Tcount = New System.Windows.Forms.ToolStripStatusLabel()
         Me.TCountLines = New System.Windows.Forms.ToolStripStatusLabel()
@@ -182,7 +182,7 @@ Partial Public Class Form1
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TNew, Me.TSave, Me.TPrint, Me.PrintPreviewButton, Me.TPageSetup, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton, Me.toolStripSeparator6, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton8, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton7, Me.TTextColor, Me.TSpeaking})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TNew, Me.TSave, Me.TPrint, Me.PrintPreviewButton, Me.TPageSetup, Me.toolStripSeparator, Me.cut, Me.copy, Me.paste, Me.undo, Me.redo, Me.FindButton, Me.DateTimeButton, Me.toolStripSeparator6, Me.BoldButton, Me.ItalicButton, Me.UnderlineButton, Me.StrikeoutButton, Me.BulletsButton, Me.AlignLeftButton, Me.AlignCenterButton, Me.AlignRightButton, Me.TTextColor, Me.TSpeaking})
         Me.ToolStrip1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.TNew.Text = "New"
@@ -197,14 +197,14 @@ Partial Public Class Form1
         Me.redo.Text = "Redo"
         Me.FindButton.Text = "Find"
         Me.DateTimeButton.Text = "Time/Date"
-        Me.ToolStripButton1.Text = "Bold"
-        Me.ToolStripButton2.Text = "Italic"
-        Me.ToolStripButton3.Text = "Underline"
-        Me.ToolStripButton8.Text = "Strikeout"
-        Me.ToolStripButton4.Text = "Bullets"
-        Me.ToolStripButton5.Text = "Left"
-        Me.ToolStripButton6.Text = "Center"
-        Me.ToolStripButton7.Text = "Right"
+        Me.BoldButton.Text = "Bold"
+        Me.ItalicButton.Text = "Italic"
+        Me.UnderlineButton.Text = "Underline"
+        Me.StrikeoutButton.Text = "Strikeout"
+        Me.BulletsButton.Text = "Bullets"
+        Me.AlignLeftButton.Text = "Left"
+        Me.AlignCenterButton.Text = "Center"
+        Me.AlignRightButton.Text = "Right"
         Me.TTextColor.Text = "Text Color"
         Me.TSpeaking.Text = "Speak"
         '

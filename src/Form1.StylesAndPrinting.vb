@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+    Private Sub ItalicButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItalicButton.Click
         ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
         ' the selection is set again; on Windows this selects what is already selected.
         EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
@@ -29,7 +29,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+    Private Sub UnderlineButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnderlineButton.Click
         ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
         ' the selection is set again; on Windows this selects what is already selected.
         EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)
@@ -54,7 +54,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+    Private Sub StrikeoutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StrikeoutButton.Click
         ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
         ' the selection is set again; on Windows this selects what is already selected.
         EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)

@@ -578,7 +578,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+    Private Sub BulletsButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BulletsButton.Click
         Try
             If EditorBox.SelectionBullet
                 EditorBox.SelectionBullet = False
@@ -590,7 +590,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+    Private Sub AlignLeftButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlignLeftButton.Click
         Try
             EditorBox.SelectionAlignment = HorizontalAlignment.Left
         catch exp as Exception
@@ -598,7 +598,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub AlignCenterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlignCenterButton.Click
         Try
             EditorBox.SelectionAlignment = HorizontalAlignment.Center
         catch exp as Exception
@@ -606,7 +606,7 @@ Partial Public Class Form1
         end try
     End Sub
 
-    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub AlignRightButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlignRightButton.Click
         Try
             EditorBox.SelectionAlignment = HorizontalAlignment.Right
         catch exp as Exception
@@ -679,7 +679,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+    Private Sub BoldButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoldButton.Click
         ' Under Mono, SelectionFont on a selection made by keys or the mouse reads the old style until
         ' the selection is set again; on Windows this selects what is already selected.
         EditorBox.Select(EditorBox.SelectionStart, EditorBox.SelectionLength)

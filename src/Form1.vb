@@ -48,20 +48,20 @@ Partial Public Class Form1
     Friend WithEvents undo As System.Windows.Forms.ToolStripButton
     Friend WithEvents redo As System.Windows.Forms.ToolStripButton
     Friend WithEvents DateTimeButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BulletsButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AlignLeftButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AlignCenterButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AlignRightButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BoldButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ItalicButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents UnderlineButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents StrikeoutButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer3 As System.Windows.Forms.Timer
 

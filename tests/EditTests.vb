@@ -141,7 +141,7 @@ Public Class EditTests
         Dim file As String = TempFile("farm.rtf")
         Dim f As garrora.Form1 = Editor("a cat" & vbLf & "A bat" & vbLf & "a rat")
         f.EditorBox.Select(2, 3)
-        f.ToolStripButton1.PerformClick()
+        f.BoldButton.PerformClick()
         Answer(ChooseFile(file, 4))
         f.MnSaveAs.PerformClick()
         f.MnReplace.PerformClick()
@@ -169,18 +169,18 @@ Public Class EditTests
     Public Sub FormatSetsFontStylesColoursAlignmentAndWrap()
         Dim f As garrora.Form1 = Editor(Sample)
         f.EditorBox.Select(0, 3)
-        For Each button As ToolStripButton In {f.ToolStripButton1, f.ToolStripButton2, f.ToolStripButton3, f.ToolStripButton8}
+        For Each button As ToolStripButton In {f.BoldButton, f.ItalicButton, f.UnderlineButton, f.StrikeoutButton}
             button.PerformClick()
         Next
         Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, f.EditorBox.SelectionFont.Style)
-        f.ToolStripButton1.PerformClick()
+        f.BoldButton.PerformClick()
         Assert.Equal(FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, f.EditorBox.SelectionFont.Style)
 
-        f.ToolStripButton6.PerformClick()
+        f.AlignCenterButton.PerformClick()
         Assert.Equal(HorizontalAlignment.Center, f.EditorBox.SelectionAlignment)
-        f.ToolStripButton7.PerformClick()
+        f.AlignRightButton.PerformClick()
         Assert.Equal(HorizontalAlignment.Right, f.EditorBox.SelectionAlignment)
-        f.ToolStripButton5.PerformClick()
+        f.AlignLeftButton.PerformClick()
         Assert.Equal(HorizontalAlignment.Left, f.EditorBox.SelectionAlignment)
 
         f.ColorDialog1.Color = Color.Red

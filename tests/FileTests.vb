@@ -36,7 +36,7 @@ Public Class FileTests
         Dim file As String = TempFile(name)
         Dim f As garrora.Form1 = Typed(Sample)
         f.EditorBox.Select(5, 4)
-        f.ToolStripButton1.PerformClick()
+        f.BoldButton.PerformClick()
         Answer(ChooseFile(file, filterIndex))
         f.MnSaveAs.PerformClick()
         Assert.Equal(Sample, f.EditorBox.Text)
