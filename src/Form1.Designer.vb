@@ -13,7 +13,7 @@ Partial Public Class Form1
         Me.MnSaveAs = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.MnPrint = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PageSetupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrevewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.MnExit = New System.Windows.Forms.ToolStripMenuItem()
@@ -90,9 +90,9 @@ Partial Public Class Form1
         Me.Timer3 = New System.Windows.Forms.Timer(Me.components)
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ShowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
         Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
         Me.PrintPreviewDialog1 = New System.Windows.Forms.PrintPreviewDialog()
@@ -113,7 +113,7 @@ Partial Public Class Form1
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnNew, Me.MnOpen, Me.MnSave, Me.MnSaveAs, Me.ToolStripSeparator1, Me.MnPrint, Me.ToolStripMenuItem4, Me.PrevewToolStripMenuItem, Me.ToolStripSeparator2, Me.MnExit})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnNew, Me.MnOpen, Me.MnSave, Me.MnSaveAs, Me.ToolStripSeparator1, Me.MnPrint, Me.PageSetupToolStripMenuItem, Me.PrevewToolStripMenuItem, Me.ToolStripSeparator2, Me.MnExit})
         Me.FileToolStripMenuItem.Text = "&File"
         Me.MnNew.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
         Me.MnNew.Text = "&New"
@@ -124,7 +124,7 @@ Partial Public Class Form1
         Me.MnSaveAs.Text = "Save &As..."
         Me.MnPrint.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
         Me.MnPrint.Text = "&Print..."
-        Me.ToolStripMenuItem4.Text = "Page Set&up..."
+        Me.PageSetupToolStripMenuItem.Text = "Page Set&up..."
         Me.PrevewToolStripMenuItem.Text = "Print Pre&view"
         Me.MnExit.Text = "E&xit"
         '
@@ -283,11 +283,11 @@ Partial Public Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripMenuItem3})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ShowToolStripMenuItem, Me.AboutToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
-        Me.ToolStripMenuItem1.Text = "Show"
-        Me.ToolStripMenuItem2.Text = "About"
-        Me.ToolStripMenuItem3.Text = "Exit"
+        Me.ShowToolStripMenuItem.Text = "Show"
+        Me.AboutToolStripMenuItem.Text = "About"
+        Me.ExitToolStripMenuItem.Text = "Exit"
         '
         'Form1
         '

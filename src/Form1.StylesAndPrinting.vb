@@ -83,7 +83,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub PageSetupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PageSetupToolStripMenuItem.Click
 
         ' The dialog opens on the document's current layout, and its result is stored back only
         ' when the user confirms with OK.

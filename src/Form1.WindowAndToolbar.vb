@@ -90,7 +90,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPageSetup.Click
-        ToolStripMenuItem4_Click(sender, e)
+        PageSetupToolStripMenuItem_Click(sender, e)
     End Sub
     Private Sub TTextColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TTextColor.Click
         MnColor_Click(sender, e)
@@ -396,20 +396,20 @@ Partial Public Class Form1
     ''' <summary>
     ''' End exits the process directly, so FormClosing and its save prompt do not run for this item.
     ''' </summary>
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         NotifyIcon1.Visible = False
         End
 
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         about.Show()
         Timer2.Enabled = True
 
     End Sub
 
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ShowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowToolStripMenuItem.Click
         Timer2.Enabled = True
         If Me.Visible = False
             Me.WindowState = FormWindowState.Maximized

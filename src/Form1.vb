@@ -33,9 +33,9 @@ Partial Public Class Form1
     Friend WithEvents TSave As System.Windows.Forms.ToolStripButton
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents PrevewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -62,7 +62,7 @@ Partial Public Class Form1
     Friend WithEvents ItalicButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents UnderlineButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents StrikeoutButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PageSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer3 As System.Windows.Forms.Timer
 
     ''' <summary>

@@ -76,7 +76,7 @@ Public Class TrayTests
         Assert.False(Mapped("0x" & f.Handle.ToString("x")), "the hidden start left the window on screen")
         Assert.True(Application.OpenForms.OfType(Of garrora.aboutshow)().Single().Visible)
         Assert.Equal("", f.EditorBox.Text)
-        f.ToolStripMenuItem1.PerformClick()
+        f.ShowToolStripMenuItem.PerformClick()
         Assert.True(f.Visible)
         Assert.True(f.Timer2.Enabled)
         Application.OpenForms.OfType(Of garrora.aboutshow)().Single().Close()
@@ -160,7 +160,7 @@ Public Class TrayTests
     <Fact>
     Public Sub AboutShowsFromHelpViewAndTheTrayAndTheWindowGreetsTheUser()
         Dim f As garrora.Form1 = StartEditor()
-        For Each item As ToolStripMenuItem In {f.MnAboutNotepad, f.LeftPanelToolStripMenuItem, f.ToolStripMenuItem2}
+        For Each item As ToolStripMenuItem In {f.MnAboutNotepad, f.LeftPanelToolStripMenuItem, f.AboutToolStripMenuItem}
             item.PerformClick()
             Application.DoEvents()
             Dim about As garrora.about = Application.OpenForms.OfType(Of garrora.about)().Single(Function(a) Not TypeOf a Is garrora.aboutshow)
