@@ -384,7 +384,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        ToolStripStatusLabel3.Text = "Today: " & CStr(Date.Now)
+        ToolStripStatusLabel3.Text = "Today: " & Date.Now
 
     End Sub
 
